@@ -1,0 +1,52 @@
+Partial Class Obreza
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents PrintPreviewDialog1 As System.Windows.Forms.PrintPreviewDialog
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents SingleScreenViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CountryWiseViewToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PortWiseViewToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MultipleScreenViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CountryVsPortToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PortWithCountryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MonthlyViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuarterlyViewToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ViewDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents YearlyViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CountryViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PortViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TabDataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MonthlyViewToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents QuarterlyViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CountryWithPortViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PortWithCountryViewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents CopyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveSearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SaveQueryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OptionsToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripStatusLabel4 As System.Windows.Forms.Label
+    Friend WithEvents Button4 As System.Windows.Forms.Button
+    Friend WithEvents FlowLayoutPanel2 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents Button7 As System.Windows.Forms.Button
+    Friend WithEvents Button8 As System.Windows.Forms.Button
+    Friend WithEvents Button9 As System.Windows.Forms.Button
+    Friend WithEvents Button10 As System.Windows.Forms.Button
+    Friend WithEvents TextBox3 As System.Windows.Forms.TextBox
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCMAW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents bgw_autocomplete As System.ComponentModel.BackgroundWorker
+    Friend WithEvents bgwITCAuto As System.ComponentModel.BackgroundWorker
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExcelReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContainsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class
