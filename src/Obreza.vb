@@ -262,8 +262,6 @@ Partial Public Class Obreza
     Private IndiaPortList As List(Of String)
     Private CountryList As List(Of String)
     Private RegionList As List(Of String)
-    Private _MissingFilesList As List(Of String)
-    Private _showhide As Integer
     ''' <summary>
     ''' The parentheses belong to splitStrHSCODE alone, so it is a String array while strHSCODE is a
     ''' single String. Both stay Nothing until assigned, and indexing either one before that throws
@@ -271,8 +269,6 @@ Partial Public Class Obreza
     ''' </summary>
     Dim strHSCODE, splitStrHSCODE() As String
     Dim sid, eid, databasename, tablename As String
-    Private _yearlist As List(Of String)
-    Private _monthlist As List(Of String)
     Dim splitStrmode() As String
     Private chapterFilter As String
     Private itchsFilter As String
@@ -288,7 +284,6 @@ Partial Public Class Obreza
     Private TotalRows As Integer
     Private maxPagesWide As Integer
     Private maxPagesTall As Integer
-    Private mcol As Integer
 #End Region
 
 End Class

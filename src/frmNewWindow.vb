@@ -1,0 +1,3 @@
+Public Class frmNewWindow
+Inherits Form
+End Class
