@@ -80,7 +80,7 @@ Partial Public Class Obreza
     ''' Only runs when the temp database exists. It records the current search in History, then
     ''' saves a copy of the temp database named after the new row's ID.
     ''' </summary>
-    Private Sub bgw_HistoryUpdate_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bgw_HistoryUpdate_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bgw_HistoryUpdate.DoWork
         If File.Exists(System.IO.Path.GetTempPath() & "tempEI.accdb") = True Then
             Dim dt As New DataTable()
             connIMS = New OleDbConnection(IMSConstring)
@@ -113,20 +113,20 @@ Partial Public Class Obreza
 
     End Sub
 
-    Private Sub TreeView3_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs)
+    Private Sub TreeView3_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles TreeView3.NodeMouseClick
         If TreeView3.CheckBoxes = True Then
 
         End If
     End Sub
 
-    Private Sub TreeView3_NodeMouseHover(sender As Object, e As TreeNodeMouseHoverEventArgs)
+    Private Sub TreeView3_NodeMouseHover(sender As Object, e As TreeNodeMouseHoverEventArgs) Handles TreeView3.NodeMouseHover
         If e.Node.IsExpanded = False Then
             e.Node.Expand()
 
         End If
     End Sub
 
-    Private Sub ViewDataToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub ViewDataToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ViewDataToolStripMenuItem1.Click
 
         ' With no node selected, SelectedNode is Nothing. The exception ends up in the empty Catch
         ' and nothing is shown.
@@ -165,7 +165,7 @@ Partial Public Class Obreza
 
     End Sub
 
-    Private Sub CloseHistoryToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub CloseHistoryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CloseHistoryToolStripMenuItem.Click
         SplitContainer3.Panel1Collapsed = True
         SplitContainer1.Panel1Collapsed = True
     End Sub
@@ -181,7 +181,7 @@ Partial Public Class Obreza
         End If
     End Sub
 
-    Private Sub DeleteSelectedToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DeleteSelectedToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteSelectedToolStripMenuItem.Click
         Try
             If TreeView3.SelectedNode.IsSelected Then
                 Dim id As String = TreeView3.SelectedNode.Name
@@ -206,7 +206,7 @@ Partial Public Class Obreza
         End Try
     End Sub
 
-    Private Sub DeleteAllToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub DeleteAllToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles DeleteAllToolStripMenuItem.Click
         Dim result As DialogResult = MessageBox.Show("Do you really want to delete all history ??", "Confirm File Delete", MessageBoxButtons.YesNo)
         If result = DialogResult.Yes Then
             Try
@@ -233,16 +233,16 @@ Partial Public Class Obreza
         frm.Show()
     End Sub
 
-    Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton15_Click(sender As Object, e As EventArgs) Handles ToolStripButton15.Click
         Dim frm As New frmExcelReports()
         frm.Show()
     End Sub
 
-    Private Sub HistoryToolStripMenuItem1_Click(sender As Object, e As EventArgs)
+    Private Sub HistoryToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles HistoryToolStripMenuItem1.Click
         ToolStripButton14_Click(sender, e)
     End Sub
 
-    Private Sub ToolStripButton12_Click_1(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton12_Click_1(sender As Object, e As EventArgs) Handles ToolStripButton12.Click
         ' At least one of code, description, country or port is required. Mode and period alone
         ' are not enough to save a bookmark.
         If TextBox1.Text = "" And TextBox2.Text = "" And ListBox1.SelectedItems.Count = 0 And ListBox2.SelectedItems.Count = 0 Then
@@ -295,7 +295,31 @@ Partial Public Class Obreza
         End Try
     End Sub
 
-    Private Sub BookMarkToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton14_Click(sender As Object, e As EventArgs) Handles ToolStripButton14.Click
+        Dim dt As New DataTable
+        SplitContainer3.Panel1Collapsed = False
+        SplitContainer3.Panel2Collapsed = True
+        SplitContainer3.SplitterDistance = 320
+        SplitContainer1.SplitterDistance = 320
+        SplitContainer1.Panel1Collapsed = False
+        SplitContainer1.Panel2Collapsed = False
+        connIMS = New OleDbConnection(IMSConstring)
+        adapter = New OleDbDataAdapter("SELECT * FROM [History] order by [ID] desc", connIMS)
+        adapter.Fill(dt)
+        TreeView3.Nodes.Clear()
+        ' A node's Name holds the History ID, which is also the snapshot's file name.
+        For Each r As DataRow In dt.Rows
+            Dim trNode As New TreeNode
+            trNode.Name = r.Item("id").ToString
+            trNode.Text = r.Item("SearchParameters").ToString & " (" & r.Item("SearchDate").ToString & ")"
+            TreeView3.Nodes.Add(trNode)
+        Next
+        TabControl3.SelectedIndex = 0
+        dt.Dispose()
+        GC.Collect()
+    End Sub
+
+    Private Sub BookMarkToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles BookMarkToolStripMenuItem.Click
         Dim dt As New DataTable
         SplitContainer3.Panel1Collapsed = False
         SplitContainer3.Panel2Collapsed = True
@@ -349,11 +373,11 @@ Partial Public Class Obreza
         GC.Collect()
     End Sub
 
-    Private Sub ToolStripButton19_Click(sender As Object, e As EventArgs)
+    Private Sub ToolStripButton19_Click(sender As Object, e As EventArgs) Handles ToolStripButton19.Click
         BookMarkToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub Button15_Click(sender As Object, e As EventArgs)
+    Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
         SplitContainer3.Panel1Collapsed = True
         SplitContainer1.Panel1Collapsed = True
 
@@ -363,7 +387,7 @@ Partial Public Class Obreza
     ''' Tab 0 reloads history and tab 1 reloads bookmarks, so each tab is rebuilt from the database
     ''' whenever it is selected.
     ''' </summary>
-    Private Sub TabControl3_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub TabControl3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl3.SelectedIndexChanged
         If TabControl3.SelectedIndex = 0 Then
             ToolStripButton14_Click(sender, e)
         ElseIf TabControl3.SelectedIndex = 1 Then

@@ -9,7 +9,7 @@ Partial Public Class Obreza
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem10.Click
         Try
             If TreeView2.SelectedNode.IsSelected = True Then
 
@@ -34,7 +34,7 @@ Partial Public Class Obreza
         End Try
     End Sub
 
-    Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem11.Click
         Dim Result1 As DialogResult = MessageBox.Show("Do you really want to delete all Bookmark ??", "Confirm Delete", MessageBoxButtons.YesNo)
         If Result1 = DialogResult.Yes Then
             Try
@@ -53,7 +53,7 @@ Partial Public Class Obreza
         End If
     End Sub
 
-    Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem12.Click
         ' Both left panels collapse, so the right-hand panels take the full width.
         SplitContainer3.Panel1Collapsed = True
         SplitContainer1.Panel1Collapsed = True
@@ -134,7 +134,7 @@ Partial Public Class Obreza
     ''' <summary>
     ''' These menu items act as one exclusive choice, and choosing one unchecks the others.
     ''' </summary>
-    Private Sub StartingWithToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub StartingWithToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartingWithToolStripMenuItem.Click
 
         mnuCMEP.Checked = False
         mnuCMAW.Checked = False
@@ -338,7 +338,7 @@ Partial Public Class Obreza
         uList.Clear()
     End Sub
 
-    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
         ' All six summary selections are cleared before the view is rebuilt without filter fields.
         ListBox7.ClearSelected()
         ListBox5.ClearSelected()
@@ -351,7 +351,7 @@ Partial Public Class Obreza
         Button16.Visible = False
     End Sub
 
-    Private Sub ITCHSCodeViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ITCHSCodeViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ITCHSCodeViewToolStripMenuItem.Click
         MuoSi = False
         MuoSiCheck = False
         field1 = "ItemNo"
@@ -366,7 +366,7 @@ Partial Public Class Obreza
         ToolStripStatusLabel4.Text = "Total Searching Time : " & Sec2Min(CInt(secondsDiff))
     End Sub
 
-    Private Sub ChapterViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChapterViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChapterViewToolStripMenuItem.Click
         MuoSi = False
         MuoSiCheck = False
         field1 = "ItemNo"
@@ -447,7 +447,7 @@ Partial Public Class Obreza
     End Sub
 
 
-    Private Sub ITCHSViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ITCHSViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ITCHSViewToolStripMenuItem.Click
         ' In year-wise mode the view fields are cleared instead of set.
         If YearWiseViewToolStripMenuItem.Checked = True Then
             tabreset()
@@ -462,7 +462,7 @@ Partial Public Class Obreza
         End If
     End Sub
 
-    Private Sub ChapterViewToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChapterViewToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChapterViewToolStripMenuItem1.Click
 
         If YearWiseViewToolStripMenuItem.Checked = True Then
             tabreset()

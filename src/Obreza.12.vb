@@ -17,7 +17,7 @@ Partial Public Class Obreza
     ''' Chapter filter. It loads every Search row whose ItemNo starts with the chosen two-character
     ''' chapter and clears the other five filter lists, so only one criterion is ever active.
     ''' </summary>
-    Private Sub ListBox8_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) 'chapter listbox
+    Private Sub ListBox8_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox8.SelectedIndexChanged 'chapter listbox
         Dim selectedList As String = ""
         Dim myvar As Object
         If ListBox8.SelectedItems.Count > 0 Then
@@ -86,7 +86,7 @@ Partial Public Class Obreza
     ''' ITC HS code filter on ItemNo. It follows the same steps as the chapter filter, but the code
     ''' is the text before the last hyphen.
     ''' </summary>
-    Private Sub ListBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) 'itc hs code listbox
+    Private Sub ListBox3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox3.SelectedIndexChanged 'itc hs code listbox
         Dim selectedList As String = ""
         Dim tempSelection As Object
         If ListBox3.SelectedItems.Count > 0 Then
@@ -145,7 +145,7 @@ Partial Public Class Obreza
     ''' Foreign country filter on CountName, using the same text-before-last-hyphen rule and
     ''' single-filter reset.
     ''' </summary>
-    Private Sub ListBox5_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) ' foreign country listbox
+    Private Sub ListBox5_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox5.SelectedIndexChanged ' foreign country listbox
         Dim selectedList As String = ""
         Dim tempSelection As Object
         If ListBox5.SelectedItems.Count > 0 Then
@@ -201,7 +201,7 @@ Partial Public Class Obreza
     ''' Port filter on the Port column, using the same parsing, reset and display steps as the other
     ''' list handlers.
     ''' </summary>
-    Private Sub ListBox6_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) ' port listbox
+    Private Sub ListBox6_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox6.SelectedIndexChanged ' port listbox
         Dim selectedList As String = ""
         Dim tempSelection As Object
         If ListBox6.SelectedItems.Count > 0 Then
@@ -256,7 +256,7 @@ Partial Public Class Obreza
     ''' Mode of transport filter on the Mode column, using the same parsing, reset and display
     ''' steps.
     ''' </summary>
-    Private Sub ListBox7_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) 'mode listbox
+    Private Sub ListBox7_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox7.SelectedIndexChanged 'mode listbox
         Dim selectedList As String = ""
         Dim tempSelection As Object
         If ListBox7.SelectedItems.Count > 0 Then
@@ -310,7 +310,7 @@ Partial Public Class Obreza
     ''' <summary>
     ''' Unit filter on the Unit column, using the same parsing, reset and display steps.
     ''' </summary>
-    Private Sub ListBox9_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) ' Unit Name
+    Private Sub ListBox9_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox9.SelectedIndexChanged ' Unit Name
         Dim selectedList As String = ""
         Dim tempSelection As Object
         If ListBox9.SelectedItems.Count > 0 Then

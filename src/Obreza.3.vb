@@ -803,5 +803,30 @@ SaveHistory:
 
     End Sub
 
+    ''' <summary>
+    ''' The [ItemDes] condition for the comma-separated phrases in Globals.ItemDesc, by the checked
+    ''' word-match item: exact phrase, all words, any word, or starting with.
+    ''' </summary>
+    Private Function GetProductSQL() As String
+        Globals.PROD_Split = Globals.ItemDesc.Split(",")
+        Globals.PROD_len = Globals.PROD_Split.Count
+        Dim phrases As New List(Of String)
+        For Each phrase As String In Globals.PROD_Split
+            phrase = phrase.Trim.Replace("'", "''")
+            If phrase = "" Then Continue For
+            Dim words As String() = phrase.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            If mnuCMAW.Checked Then
+                phrases.Add("([ItemDes] like '%" & String.Join("%' and [ItemDes] like '%", words) & "%')")
+            ElseIf mnuCMANW.Checked Then
+                phrases.Add("([ItemDes] like '%" & String.Join("%' or [ItemDes] like '%", words) & "%')")
+            ElseIf StartingWithToolStripMenuItem.Checked Then
+                phrases.Add("[ItemDes] like '" & phrase & "%'")
+            Else
+                phrases.Add("[ItemDes] like '%" & phrase & "%'")
+            End If
+        Next
+        Return "(" & String.Join(" or ", phrases) & ")"
+    End Function
+
 
 End Class

@@ -286,6 +286,21 @@ Partial Public Class Obreza
         End Try
     End Sub
     ''' <summary>
+    ''' Removes the export template's empty "Sheet1" from the workbook at path.
+    ''' </summary>
+    Private Sub DeleteExcelSheet(ByVal path As String)
+        Dim xlApp As New Excel.Application
+        xlApp.DisplayAlerts = False
+        Dim xlBook As Excel.Workbook = xlApp.Workbooks.Open(path)
+        CType(xlBook.Worksheets("Sheet1"), Excel.Worksheet).Delete()
+        xlBook.Save()
+        xlBook.Close()
+        xlApp.Quit()
+        releaseObject(xlBook)
+        releaseObject(xlApp)
+    End Sub
+
+    ''' <summary>
     ''' Writes one sheet per entry in distinct_teams into the workbook at DefaultExcelPath. Each
     ''' sheet holds the [Search] rows whose field matches that entry.
     ''' </summary>

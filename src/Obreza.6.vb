@@ -229,7 +229,7 @@ Partial Public Class Obreza
         GetMonths(syear.Text, smonth)
     End Sub
 
-    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click, btndesc.Click
         ' The menu opens 20 pixels right and below btndesc's top-left corner.
         wordsearch.Show(btndesc, 20, 20)
     End Sub
@@ -253,7 +253,7 @@ Partial Public Class Obreza
         Application.Exit()
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub RadioButton2_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton2.CheckedChanged
         SplitContainer2.SplitterDistance = 125
         Label9.Text = "Supplier Country"
         ' type must be set before the query is built, because it is spliced into the alias as
@@ -296,7 +296,7 @@ Partial Public Class Obreza
 
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub RadioButton1_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton1.CheckedChanged
         Threading.Thread.Sleep(20)
         SplitContainer2.SplitterDistance = 125
         Threading.Thread.Sleep(20)
@@ -380,7 +380,7 @@ Partial Public Class Obreza
 
 
 
-    Private Sub Label1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Label1_Click(sender As System.Object, e As System.EventArgs) Handles Label1.Click
         WebBrowser1.Navigate("http://www.tradeportal.example/")
         ' Show the browser panel and collapse the results panel.
         SplitContainer1.Panel1Collapsed = False
@@ -417,7 +417,7 @@ Partial Public Class Obreza
         f1.Show()
     End Sub
 
-    Private Sub Button5_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
         Dim f1 As New frmITC
         f1.ShowDialog(Me)
         ' A comma is added only when both the box and the new selection have text, so there is
@@ -430,19 +430,19 @@ Partial Public Class Obreza
         ' so the value is read only after the dialog closes.
         addAdvSearch = ""
     End Sub
-    Private Sub Button5_MouseEnter(sender As Object, e As System.EventArgs)
+    Private Sub Button5_MouseEnter(sender As Object, e As System.EventArgs) Handles Button5.MouseEnter
         Button5.BackColor = Color.Red
     End Sub
 
-    Private Sub Button5_MouseLeave(sender As Object, e As System.EventArgs)
+    Private Sub Button5_MouseLeave(sender As Object, e As System.EventArgs) Handles Button5.MouseLeave
         Button5.BackColor = Color.SteelBlue
     End Sub
 
-    Private Sub btndesc_MouseEnter(sender As Object, e As System.EventArgs)
+    Private Sub btndesc_MouseEnter(sender As Object, e As System.EventArgs) Handles btndesc.MouseEnter
         btndesc.BackColor = Color.Red
     End Sub
 
-    Private Sub btndesc_MouseLeave(sender As Object, e As System.EventArgs)
+    Private Sub btndesc_MouseLeave(sender As Object, e As System.EventArgs) Handles btndesc.MouseLeave
         btndesc.BackColor = Color.SteelBlue
     End Sub
 

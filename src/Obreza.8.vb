@@ -538,7 +538,7 @@ Partial Public Class Obreza
 
     End Sub
 
-    Private Sub YearWiseViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub YearWiseViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YearWiseViewToolStripMenuItem.Click
         If YearWiseViewToolStripMenuItem.Checked = True Then
             tabreset()
             YearWiseViewToolStripMenuItem.Checked = False

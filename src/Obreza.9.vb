@@ -177,7 +177,7 @@ Partial Public Class Obreza
         mrow = 0
         dgv1 = Nothing
     End Sub
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Dim s As String = ""
         Dim s1 As String = ""
         Dim sh3 As String = ""
