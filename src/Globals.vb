@@ -128,11 +128,10 @@ Module Globals
 
         prompt1 = mins.ToString + " minutes and " + hrs.ToString + " seconds."
 
-        ' The hour prefix is added only above 60 minutes, and the minute count is not reduced by
-        ' it.
+        ' Above 60 minutes the whole hours are split off, so 3700 seconds give "1 hours, 1 minutes
+        ' and 40 seconds."
         If mins > 60 Then
-            hrs = mins \ 60
-            prompt1 = hrs.ToString + "hours, " + prompt1
+            prompt1 = (mins \ 60).ToString + " hours, " + (mins Mod 60).ToString + " minutes and " + hrs.ToString + " seconds."
         End If
         Return prompt1
     End Function

@@ -166,7 +166,29 @@ Partial Public Class Obreza
             End If
         Next
 
+        bgwITCAuto.RunWorkerAsync()
+        bgw_autocomplete.RunWorkerAsync()
         FormLoadCondition = False
+    End Sub
+
+    Private Sub bgwITCAuto_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwITCAuto.DoWork
+        CBAutocompleteSource()
+    End Sub
+
+    Private Sub bgwITCAuto_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwITCAuto.RunWorkerCompleted
+        TextBox1.AutoCompleteCustomSource = ms
+        TextBox1.AutoCompleteSource = AutoCompleteSource.CustomSource
+        TextBox1.AutoCompleteMode = AutoCompleteMode.SuggestAppend
+    End Sub
+
+    Private Sub bgw_autocomplete_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgw_autocomplete.DoWork
+        CBITEMAutocompleteSource()
+    End Sub
+
+    Private Sub bgw_autocomplete_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw_autocomplete.RunWorkerCompleted
+        TextBox2.AutoCompleteCustomSource = ms2
+        TextBox2.AutoCompleteSource = AutoCompleteSource.CustomSource
+        TextBox2.AutoCompleteMode = AutoCompleteMode.SuggestAppend
     End Sub
 
     Public Function Table_Add(ByVal name As String) As DataTable

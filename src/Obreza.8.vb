@@ -296,6 +296,7 @@ Partial Public Class Obreza
         ' something is selected.
         Country_Split = New String() {}
         Country_len = 0
+        _country = ""
         If ListBox1.SelectedItems.Count > 0 Then
             For Each obj As Object In ListBox1.SelectedItems
                 _country = _country + obj.ToString() + ","
@@ -321,6 +322,7 @@ Partial Public Class Obreza
         Port_Split = New String() {}
         Port_len = 0
 
+        _port = ""
         If ListBox2.SelectedItems.Count > 0 Then
             For Each obj As Object In ListBox2.SelectedItems
                 _port = _port + obj.ToString() + ","

@@ -530,4 +530,54 @@ Partial Public Class Obreza
     End Sub
 
 
+    ''' <summary>
+    ''' Paging: first, previous, next and last window of Rows rows of [Search].
+    ''' </summary>
+    Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click, Button8.Click, Button9.Click, Button10.Click
+        Dim low As Integer = Low_ID
+        If sender Is Button7 Then
+            low = 1
+        ElseIf sender Is Button8 Then
+            low = Math.Max(1, Low_ID - Rows)
+        ElseIf sender Is Button9 Then
+            If Low_ID + Rows <= rowcount Then low = Low_ID + Rows
+        Else
+            low = ((rowcount - 1) \ Rows) * Rows + 1
+        End If
+        dtMain = FilterID(low, low + Rows - 1, ToolStripStatusLabel4)
+        DataGridView1.DataSource = dtMain
+        TextBox3.Text = Low_ID & " — " & High_ID
+    End Sub
+
+    Private Sub Button13_Click(sender As System.Object, e As System.EventArgs) Handles Button13.Click
+        Value = 0
+        Value2 = 0
+        Label13.Text = ""
+        Button13.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Product filter on the shown rows: keep (Contains) or drop (Does not contain) the rows
+    ''' whose description holds the words asked for.
+    ''' </summary>
+    Private Sub ContainsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ContainsToolStripMenuItem.Click, DoesNotContainToolStripMenuItem.Click
+        Product_Filter = InputBox("Product description words (separated by commas or spaces):", "Product Filter")
+        ProductContains = sender Is ContainsToolStripMenuItem
+        If ProductContains Then
+            DoesContains(DataGridView1, dtMain)
+        Else
+            DoesNotContains(DataGridView1, dtMain)
+        End If
+    End Sub
+
+    Private Sub ClearFilterToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles ClearFilterToolStripMenuItem.Click
+        Product_Filter = ""
+        If TabControl1.Visible And TabControl1.TabPages.Count > 0 Then
+            TabControl1_SelectedIndexChanged(sender, e)
+        Else
+            dtMain = FilterID(Low_ID, High_ID, ToolStripStatusLabel4)
+            DataGridView1.DataSource = dtMain
+        End If
+    End Sub
+
 End Class
