@@ -47,7 +47,7 @@ Partial Public Class Obreza
                 connIMS.Close()
             Catch ex As Exception
             Finally
-                ToolStripButton14_Click(sender, e)
+                ToolStripButton19_Click(sender, e)
 
             End Try
         End If
@@ -231,9 +231,8 @@ Partial Public Class Obreza
             countryList = (From row In dt Select row.Field(Of String)("CountName")).ToList
             pList = (From row In dt Select row.Field(Of String)("Port")).ToList
             mList = (From row In dt Select row.Field(Of String)("Mode")).ToList
-            ' cList is read from ItemNo, the same column as ItemList, so the chapter summary shows
-            ' the same entries and counts as the code summary.
-            cList = (From row In dt Select row.Field(Of String)("ItemNo")).ToList
+            ' A chapter is the first two characters of ItemNo, as ListBox8 and Chapter take it.
+            cList = (From row In dt Select row.Field(Of String)("ItemNo").Substring(0, 2)).ToList
             uList = (From row In dt Select row.Field(Of String)("Unit")).ToList
             dt = Nothing
             adapter = Nothing

@@ -526,8 +526,8 @@ Partial Public Class Obreza
             TabControl2.TabPages.Clear()
             TabControl2.TabPages.Add("Jan~Mar")
             TabControl2.TabPages.Add("Apr~Jun")
-            TabControl2.TabPages.Add("Jul~Aug")
-            TabControl2.TabPages.Add("Sep~Dec")
+            TabControl2.TabPages.Add("Jul~Sep")
+            TabControl2.TabPages.Add("Oct~Dec")
 
             TabControl2.Dock = DockStyle.Fill
             TabControl2.Visible = True

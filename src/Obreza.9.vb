@@ -580,4 +580,24 @@ Partial Public Class Obreza
         End If
     End Sub
 
+    ''' <summary>
+    ''' An inner tab shows its rows: a quarter of the selected year, or the rows of field2 = inner tab
+    ''' under field1 = outer tab.
+    ''' </summary>
+    Private Sub TabControl2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl2.SelectedIndexChanged
+        If MuoSi = False Or TabControl2.SelectedIndex < 0 Or TabControl1.SelectedIndex < 0 Then Exit Sub
+        If QuarterlyViewToolStripMenuItem1.Checked Then
+            Quarterly(syear.Text, eyear.Text, TabControl2.SelectedIndex + 1, False)
+        ElseIf field1 <> "" And field2 <> "" Then
+            searchData = New OleDbConnection(searchConstring)
+            dtMain = New DataTable
+            dadapter = New OleDbDataAdapter("Select " & query & " from [Search] where [" & field2 & "] like ? and [" & field1 & "] like ?", searchData)
+            dadapter.SelectCommand.Parameters.AddWithValue("?", TabControl2.SelectedTab.Text & "%")
+            dadapter.SelectCommand.Parameters.AddWithValue("?", TabControl1.SelectedTab.Text & "%")
+            dadapter.Fill(dtMain)
+            DataGridView1.DataSource = dtMain
+            TabControl2.SelectedTab.Controls.Add(DataGridView1)
+        End If
+    End Sub
+
 End Class
