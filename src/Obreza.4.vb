@@ -311,6 +311,10 @@ Partial Public Class Obreza
             ' Doubling "]" keeps a field name that contains "]" inside the bracketed identifier.
             Using da = New OleDbDataAdapter("Select distinct [" + Replace(field, "]", "]]") + "] from [Search]", cn)
                 Using ds = New DataTable
+                    da.Fill(ds)
+                    For Each row As DataRow In ds.Rows
+                        distinct_teams.Add(row(0).ToString)
+                    Next
                 End Using
             End Using
         End Using

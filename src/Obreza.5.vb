@@ -211,6 +211,7 @@ Partial Public Class Obreza
                             DeleteExcelSheet(DefaultExcelPath)
                         End Try
                     End If
+                    AddExcelReport()
                 Else
                     MessageBox.Show("No Data Available :" + Environment.NewLine + " Export to Excel File Not Possible" + Environment.NewLine + "Please [Search] a data before exporting to Excel File", "No Data to Export", MessageBoxButtons.OK)
                 End If
@@ -232,6 +233,21 @@ Partial Public Class Obreza
                 GC.Collect()
             End Try
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Records the exported workbook in [ExcelReport]; its FileName starts with the type, which the
+    ''' Excel reports window reads to pick the columns.
+    ''' </summary>
+    Private Sub AddExcelReport()
+        Using cn As New OleDb.OleDbConnection(IMSConstring)
+            Dim cmd As New OleDb.OleDbCommand("Insert into [ExcelReport]([FileName],[FileDate],[Path]) Values(?,?,?)", cn)
+            cmd.Parameters.AddWithValue("?", type & " - " & IO.Path.GetFileName(DefaultExcelPath))
+            cmd.Parameters.Add("?", OleDb.OleDbType.Date).Value = Date.Now
+            cmd.Parameters.AddWithValue("?", DefaultExcelPath)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
     End Sub
 
     ''' <summary>

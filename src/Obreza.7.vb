@@ -273,6 +273,7 @@ Partial Public Class Obreza
                     End Try
 
                 End If
+                AddExcelReport()
 
             Else
                 MessageBox.Show("No Data Available :" & System.Environment.NewLine & " Export to Excel File Not Possible" & System.Environment.NewLine & "Please [Search] a data before exporting to Excel File", "No Data to Export", MessageBoxButtons.OK)
