@@ -25,7 +25,7 @@ Partial Public Class Obreza
             DataGridView1.Columns("ITC HS Code").Visible = False
         End If
         If (tblrow(0)("ItemDes").ToString = "0") Then
-            DataGridView1.Columns("Product Description").Visible = False
+            DataGridView1.Columns(type & "ed Product Description").Visible = False
         End If
         If (tblrow(0)("Qty").ToString = "0") Then
             DataGridView1.Columns("Quantity").Visible = False

@@ -264,6 +264,13 @@ Partial Public Class Obreza
         StartingWithToolStripMenuItem.Checked = False
     End Sub
 
+    Private Sub mnuCMAW_Click(sender As System.Object, e As System.EventArgs) Handles mnuCMAW.Click
+        mnuCMEP.Checked = False
+        mnuCMAW.Checked = True
+        mnuCMANW.Checked = False
+        StartingWithToolStripMenuItem.Checked = False
+    End Sub
+
     Private Sub AnywhereInThePhraseToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles mnuCMANW.Click
         mnuCMEP.Checked = False
         mnuCMAW.Checked = False

@@ -1,9 +1,5 @@
 ' Stand-in for Excel's interop assembly (Microsoft.Office.Interop.Excel), on ClosedXML:
 ' only the classes and members TalriZo calls.
-Imports System.Collections.Generic
-Imports System.IO
-Imports ClosedXML.Excel
-
 Namespace Microsoft.Office.Interop.Excel
 
     Public Class Application
