@@ -165,7 +165,7 @@ Partial Public Class Obreza
 
     End Sub
 
-    Private Sub CloseHistoryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CloseHistoryToolStripMenuItem.Click
+    Private Sub CloseHistoryToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CloseHistoryToolStripMenuItem.Click, Button14.Click
         SplitContainer3.Panel1Collapsed = True
         SplitContainer1.Panel1Collapsed = True
     End Sub

@@ -417,7 +417,7 @@ Partial Public Class Obreza
 
     End Sub
 
-    Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem6.Click
         ' Windows paths are case-insensitive, so "Data in Excel" and "Data In Excel" refer to the
         ' same folder.
         Dim targetFolder As String = Application.StartupPath & "\Data in Excel\"

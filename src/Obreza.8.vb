@@ -9,7 +9,7 @@ Partial Public Class Obreza
     ''' exist, picks the next SearchID, logs the filters in SavedSearch, and then copies the
     ''' [Search] rows into a new table in SaveSearch.accdb.
     ''' </summary>
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click, SaveSearchToolStripMenuItem.Click
         Me.Cursor = Cursors.WaitCursor
         If DataGridView1.Rows.Count <= 0 Then
             Dim obj As Dialog1 = New Dialog1()
@@ -178,7 +178,7 @@ Partial Public Class Obreza
 
     End Sub
 
-    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, SaveQueryToolStripMenuItem.Click
 
         ' At least one of HS code, description, country or port must be set before a query preset
         ' can be saved.
