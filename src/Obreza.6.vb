@@ -420,10 +420,10 @@ Partial Public Class Obreza
     Private Sub ToolStripMenuItem1_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem6.Click
         ' Windows paths are case-insensitive, so "Data in Excel" and "Data In Excel" refer to the
         ' same folder.
-        Dim targetFolder As String = Application.StartupPath & "\Data in Excel\"
+        Dim targetFolder As String = Application.StartupPath & "\Data in Excel"
 
         If IO.Directory.Exists(targetFolder) = True Then
-            System.Diagnostics.Process.Start("explorer.exe", targetFolder)
+            System.Diagnostics.Process.Start("explorer.exe", """" & targetFolder & """")
         Else
             Dim msg As DialogResult
             msg = MessageBox.Show("Directory does not exist. Do you wish to create the directory for future use", "Excel data not found", MessageBoxButtons.YesNo)
@@ -436,7 +436,7 @@ Partial Public Class Obreza
                 d1.Text = "Directory created Succesfully"
                 d1.ShowDialog()
 
-                System.Diagnostics.Process.Start("explorer.exe", targetFolder)
+                System.Diagnostics.Process.Start("explorer.exe", """" & targetFolder & """")
             End If
         End If
     End Sub

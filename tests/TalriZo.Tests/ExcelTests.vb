@@ -1,0 +1,177 @@
+Public Class ExcelTests
+    Private ReadOnly Folder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Data In Excel")
+    Private ReadOnly Book As String = Path.Combine(Folder, "61091000-December-2021-Ex.xlsx")
+
+    ''' <summary>Searches the two exports of code 61091000 (United States, Japan) with no view checked.</summary>
+    Private Sub Search()
+        UI.Run(Sub()
+                   Main.Button6.PerformClick()
+                   Main.YearWiseViewToolStripMenuItem.PerformClick()
+                   If Main.YearWiseViewToolStripMenuItem.Checked Then Main.YearWiseViewToolStripMenuItem.PerformClick()
+                   Main.TextBox1.Text = "61091000"
+                   Main.Button1.PerformClick()
+               End Sub)
+        Directory.CreateDirectory(Folder)
+        File.Delete(Book)
+    End Sub
+
+    ''' <summary>Each sheet of the workbook as "name=" and the Foreign Country of its rows.</summary>
+    Private Function Sheets() As String()
+        Using wb As New ClosedXML.Excel.XLWorkbook(Book)
+            Return wb.Worksheets.Select(Function(ws)
+                                            Dim col = ws.Row(1).CellsUsed().First(Function(c) c.GetString() = "Foreign Country").Address.ColumnNumber
+                                            Return ws.Name & "=" & String.Join(";", ws.RowsUsed().Skip(1).Select(Function(r) r.Cell(col).GetString()))
+                                        End Function).ToArray
+        End Using
+    End Function
+
+    ''' <summary>Job 12: the selected cells go into a copy of Template2.xlsx from row 6; a second export asks before overwriting.</summary>
+    <Fact>
+    Public Sub SelectedCellsArePastedIntoTheTemplateFromRowSix()
+        Search()
+        UI.Answer("Yes", "Yes")
+        UI.Run(Sub()
+                   Main.DataGridView1.SelectAll()
+                   Main.Button2.PerformClick()
+               End Sub)
+        Using wb As New ClosedXML.Excel.XLWorkbook(Book)
+            Dim ws = Assert.Single(wb.Worksheets)
+            Assert.Equal("61091000-", ws.Name)
+            Assert.Equal({6, 7}, ws.RowsUsed().Select(Function(r) r.RowNumber()))
+            Assert.Contains("United States", ws.Row(6).CellsUsed().Select(Function(c) c.GetString()))
+            Assert.Contains("Japan", ws.Row(7).CellsUsed().Select(Function(c) c.GetString()))
+        End Using
+
+        Shown.Clear()
+        UI.Answer("Yes", "No")
+        UI.Run(Sub()
+                   Main.DataGridView1.ClearSelection()
+                   Main.DataGridView1.Rows(1).Selected = True
+                   Main.ExportSelectedItemToolStripMenuItem.PerformClick()
+               End Sub)
+        Assert.Contains(Shown, Function(s) s.Contains("File Already Exists"))
+        Using wb As New ClosedXML.Excel.XLWorkbook(Book)
+            Dim ws = Assert.Single(wb.Worksheets)
+            Assert.Equal(6, ws.RowsUsed().Single().RowNumber())
+            Assert.Contains("Japan", ws.Row(6).CellsUsed().Select(Function(c) c.GetString()))
+        End Using
+    End Sub
+
+    ''' <summary>Job 13: export-all writes one sheet per value of the checked view (or "Data Sheet"), each with
+    ''' exactly its rows, the template's Sheet1 removed, and records each workbook in [ExcelReport].</summary>
+    <Fact>
+    Public Sub ExportAllWritesOneSheetPerValueOfTheCheckedView()
+        Search()
+        Dim reports = Db("imsDB.accdb", "select * from [ExcelReport]").Rows.Count
+        Dim views As New List(Of Tuple(Of ToolStripMenuItem, String()))
+        UI.Run(Sub()
+                   views.Add(Tuple.Create(CType(Nothing, ToolStripMenuItem), {"Data Sheet=United States;Japan"}))
+                   views.Add(Tuple.Create(Main.YearWiseViewToolStripMenuItem, {"2021=United States;Japan"}))
+                   views.Add(Tuple.Create(Main.MonthlyViewToolStripMenuItem, {"December-2021 =United States;Japan"}))
+                   views.Add(Tuple.Create(Main.QuarterlyViewToolStripMenuItem1, {"Jan~Mar,2021=", "Apr~Jun,2021=", "Jul~Sep,2021=", "Oct~Dec,2021=United States;Japan"}))
+                   views.Add(Tuple.Create(Main.PortWiseViewToolStripMenuItem1, {"Nhava Sheva Sea=United States", "Delhi Air=Japan"}))
+                   views.Add(Tuple.Create(Main.CountryWiseViewToolStripMenuItem1, {"United States=United States", "Japan=Japan"}))
+                   views.Add(Tuple.Create(Main.CountryVsPortToolStripMenuItem, {"United States-Nhava Sheva Sea =United States", "Japan-Delhi Air =Japan"}))
+                   views.Add(Tuple.Create(Main.PortWithCountryToolStripMenuItem, {"Nhava Sheva Sea-United States =United States", "Delhi Air-Japan =Japan"}))
+               End Sub)
+        For Each v In views
+            UI.Answer("No", "Yes")
+            UI.Run(Sub()
+                       If v.Item1 IsNot Nothing Then v.Item1.PerformClick()
+                       Main.Button2.PerformClick()
+                   End Sub)
+            Assert.Equal(v.Item2.OrderBy(Function(x) x), Sheets().OrderBy(Function(x) x))
+        Next
+        UI.Run(Sub() views.Last.Item1.PerformClick())
+        Dim rows = Db("imsDB.accdb", "select * from [ExcelReport] order by [ID]").Rows
+        Assert.Equal(reports + views.Count, rows.Count)
+        Assert.Equal("Export - 61091000-December-2021-Ex.xlsx", rows(rows.Count - 1)("FileName"))
+        Assert.Equal(Book, CStr(rows(rows.Count - 1)("Path")).Replace("\", "/"))
+    End Sub
+
+    ''' <summary>The menu's export-all splits the month view by month name alone, and shows the saved
+    ''' message when msgState is not 1.</summary>
+    <Fact>
+    Public Sub ExportAllMenuSplitsMonthsAndShowsTheSavedMessage()
+        Search()
+        Shown.Clear()
+        UI.Answer("Yes")
+        Try
+            UI.Run(Sub()
+                       Globals._val = 0
+                       Main.MonthlyViewToolStripMenuItem.PerformClick()
+                       Main.ExportAllDataToolStripMenuItem.PerformClick()
+                       Main.MonthlyViewToolStripMenuItem.PerformClick()
+                   End Sub)
+        Finally
+            Globals._val = 1
+        End Try
+        Assert.Equal({"December=United States;Japan"}, Sheets())
+        Assert.Contains(Shown, Function(s) s.Contains("File Has Been Saved Successfully"))
+    End Sub
+
+    ''' <summary>Job 14: the reports window lists an export-all workbook; choosing it when its file is gone drops its row.</summary>
+    <Fact>
+    Public Sub ExcelReportsListsWorkbooksAndDropsVanishedOnes()
+        Search()
+        UI.Answer("No", "Yes")
+        UI.Run(Sub() Main.Button2.PerformClick())
+        UI.Run(Sub() Main.ToolStripButton15.PerformClick())
+        Dim id As String = Nothing
+        UI.Run(Sub()
+                   Dim frm = Application.OpenForms.OfType(Of frmExcelReports).Single
+                   Dim item = frm.ListView1.Items.Cast(Of ListViewItem).Last
+                   id = item.Text
+                   Assert.Equal("Export - 61091000-December-2021-Ex.xlsx", item.SubItems(1).Text)
+                   File.Delete(Book)
+                   item.Selected = True
+                   Assert.DoesNotContain(frm.ListView1.Items.Cast(Of ListViewItem), Function(i) i.Text = id)
+                   frm.Close()
+               End Sub)
+        Assert.Equal(0, Db("imsDB.accdb", "select * from [ExcelReport] where [ID] = " & id).Rows.Count)
+    End Sub
+
+    ''' <summary>Job 15: View > Excel Data creates the missing folder on request and opens it in Explorer, as
+    ''' Dialog1's link does; a recording explorer.exe first on PATH keeps the argument it gets.</summary>
+    <Fact>
+    Public Sub ExcelDataOpensTheFolderCreatingItOnRequest()
+        Dim bin = Path.Combine(Path.GetTempPath(), "talrizo-explorer")
+        Dim got = Path.Combine(bin, "arg")
+        Directory.CreateDirectory(bin)
+        File.WriteAllText(Path.Combine(bin, "explorer.exe"), "#!/bin/sh" & vbLf & "printf '%s' ""$1"" > """ & got & ".tmp"" && mv """ & got & ".tmp"" """ & got & """" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(bin, "explorer.exe")).WaitForExit()
+        Dim oldPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & oldPath)
+        Dim opened = Function() As String
+                         Dim deadline = Date.Now.AddSeconds(10)
+                         While Not File.Exists(got) AndAlso Date.Now < deadline
+                             Threading.Thread.Sleep(100)
+                         End While
+                         Dim arg = File.ReadAllText(got)
+                         File.Delete(got)
+                         Return arg
+                     End Function
+        Try
+            File.Delete(got)
+            Directory.Delete(Folder, True)
+            Shown.Clear()
+            UI.Answer("Yes")
+            UI.Run(Sub() Main.ToolStripMenuItem6.PerformClick())
+            Assert.Contains(Shown, Function(s) s.Contains("Directory has been created"))
+            Assert.True(Directory.Exists(Folder))
+            Assert.Equal(Application.StartupPath & "\Data in Excel", opened())
+
+            Directory.Delete(Folder, True)
+            UI.Run(Sub()
+                       Using d As New Dialog1
+                           GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d.LinkLabel1, {New LinkLabelLinkClickedEventArgs(Nothing)})
+                       End Using
+                   End Sub)
+            Assert.True(Directory.Exists(Folder))
+            Assert.Equal(Application.StartupPath & "\Data In Excel", opened())
+        Finally
+            Environment.SetEnvironmentVariable("PATH", oldPath)
+            Directory.CreateDirectory(Folder)
+        End Try
+    End Sub
+End Class
