@@ -358,6 +358,8 @@ Partial Public Class Obreza
         Dim date1 As DateTime
         Dim date2 As DateTime
         date1 = Date.Now
+        ' Mono throws when tab pages holding the focus are cleared, so the focus goes to the tabs first.
+        TabControl1.Focus()
         TabCheck(field1, field2)
         date2 = Date.Now
         ' DateDiff counts whole seconds, so a search under one second shows as zero.
@@ -373,6 +375,7 @@ Partial Public Class Obreza
         Dim date1 As DateTime
         Dim date2 As DateTime
         date1 = Date.Now
+        TabControl1.Focus()
         TabControl1.TabPages.Clear()
         TabControl2.TabPages.Clear()
         ' field2 was just set to "", so this branch always hides TabControl2.

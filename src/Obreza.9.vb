@@ -259,7 +259,7 @@ Partial Public Class Obreza
             ' below is not applied to it.
             If QuarterlyViewToolStripMenuItem1.Checked Then
                 TabControl1.TabPages.Item(curr1tab).Controls.Add(TabControl2)
-                Call Quarterly(syear.Text, eyear.Text, 1, False)
+                Call Quarterly(syear.Text, eyear.Text, TabControl2.SelectedIndex + 1, False)
                 Exit Sub
             End If
 
