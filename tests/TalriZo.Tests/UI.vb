@@ -3,13 +3,13 @@
 ''' <summary>
 ''' Runs test code on one UI thread with a message loop, as the program does, and answers the
 ''' modal dialogs the code opens: the next queued answer names the button to click (after
-''' "=text" for a text box), and a dialog with no answer queued is closed. What each dialog said
-''' is kept in Shown.
+''' "=text" for a text box) or is an action run on the dialog, which stays open; a dialog with
+''' no answer queued is closed. What each dialog said is kept in Shown.
 ''' </summary>
 Public Module UI
     Private host As Form
     Private hostThread As Threading.Thread
-    Private ReadOnly answers As New Queue(Of String)
+    Private ReadOnly answers As New Queue(Of Object)
     Public ReadOnly Shown As New List(Of String)
 
     Public ReadOnly Property Main As Obreza
@@ -23,6 +23,13 @@ Public Module UI
             For Each b In buttons
                 answers.Enqueue(b)
             Next
+        End SyncLock
+    End Sub
+
+    ''' <summary>Queues an action to run on the next modal dialog (to set its fields).</summary>
+    Public Sub Answer(action As Action(Of Form))
+        SyncLock answers
+            answers.Enqueue(action)
         End SyncLock
     End Sub
 
@@ -59,8 +66,15 @@ Public Module UI
         Return dt
     End Function
 
+    ' Mono takes Application.StartupPath from the process's first argument (here the test host):
+    ' it is set to the program's exe in the output folder, as when the program runs.
+    <Runtime.InteropServices.DllImport("__Internal")>
+    Private Function mono_runtime_set_main_args(argc As Integer, <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPArray, ArraySubType:=Runtime.InteropServices.UnmanagedType.LPStr)> argv() As String) As Integer
+    End Function
+
     Private Sub Start()
         Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+        mono_runtime_set_main_args(1, {Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TalriZo.exe")})
         Dim ready As New Threading.ManualResetEvent(False)
         hostThread = New Threading.Thread(Sub()
                                           host = New Form
@@ -69,7 +83,11 @@ Public Module UI
                                           AddHandler timer.Tick, AddressOf Tick
                                           timer.Start()
                                           ready.Set()
-                                          Application.Run()
+                                          ' Application.Exit (the program's Exit) ends a loop: the next runs on this same
+                                          ' thread, to which Mono's WindowsFormsSynchronizationContext posts for good.
+                                          Do
+                                              Application.Run()
+                                          Loop
                                       End Sub)
         hostThread.SetApartmentState(Threading.ApartmentState.STA)
         hostThread.IsBackground = True
@@ -77,28 +95,31 @@ Public Module UI
         ready.WaitOne()
     End Sub
 
+    ' Only the innermost modal dialog is answered, and its answer runs after the tick returns:
+    ' Mono fires no tick while one runs, so a dialog opened by the answer gets its own tick.
     Private Sub Tick(sender As Object, e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If Not f.Modal OrElse Not f.Visible Then Continue For
-            Dim texts As New List(Of String) From {f.Text}
-            Dim field = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            If field IsNot Nothing Then texts.Add(CStr(field.GetValue(f)))
-            Dim buttons As New List(Of Button), boxes As New List(Of TextBox)
-            Collect(f, texts, buttons, boxes)
-            Shown.Add(String.Join(" | ", texts))
-            Dim answer As String = Nothing
-            SyncLock answers
-                If answers.Count > 0 Then answer = answers.Dequeue
-            End SyncLock
-            If answer Is Nothing Then
-                f.Close()
-                Continue For
-            End If
-            Dim parts = answer.Split("="c)
-            If parts.Length > 1 AndAlso boxes.Count > 0 Then boxes(0).Text = parts(1)
-            Dim b = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = parts(0))
-            If b Is Nothing Then f.Close() Else b.PerformClick()
-        Next
+        Dim f = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+        If f Is Nothing Then Return
+        Dim texts As New List(Of String) From {f.Text}
+        Dim field = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If field IsNot Nothing Then texts.Add(CStr(field.GetValue(f)))
+        Dim buttons As New List(Of Button), boxes As New List(Of TextBox)
+        Collect(f, texts, buttons, boxes)
+        ' A dialog whose buttons are all hidden is busy (a progress window): left until it shows one.
+        If buttons.Count > 0 AndAlso Not buttons.Exists(Function(x) x.Visible) Then Return
+        Shown.Add(String.Join(" | ", texts))
+        Dim answer As Object = Nothing
+        SyncLock answers
+            If answers.Count > 0 Then answer = answers.Dequeue
+        End SyncLock
+        If TypeOf answer Is Action(Of Form) Then
+            f.BeginInvoke(CType(answer, Action(Of Form)), f)
+            Return
+        End If
+        Dim parts = If(CStr(answer), "").Split("="c)
+        If parts.Length > 1 AndAlso boxes.Count > 0 Then boxes(0).Text = parts(1)
+        Dim b = buttons.FirstOrDefault(Function(x) x.Text.Replace("&", "") = parts(0))
+        If b Is Nothing Then f.Close() Else f.BeginInvoke(New Action(AddressOf b.PerformClick))
     End Sub
 
     Private Sub Collect(c As Control, texts As List(Of String), buttons As List(Of Button), boxes As List(Of TextBox))
