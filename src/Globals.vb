@@ -265,9 +265,11 @@ Last:
     End Sub
 
     Public Sub CBAutocompleteSource()
-        connITCHS = New OleDb.OleDbConnection(itchsConstring)
-        dadapter = New OleDbDataAdapter("Select Distinct [Obreza Code] from ChapterDetails order by [Obreza Code] Asc", connITCHS)
-        dtAutoComplete = New DataTable
+        ' Runs on a background worker beside the other one and the UI, so it keeps its own adapter,
+        ' connection and table.
+        Dim connITCHS As New OleDb.OleDbConnection(itchsConstring)
+        Dim dadapter As New OleDbDataAdapter("Select Distinct [Obreza Code] from ChapterDetails order by [Obreza Code] Asc", connITCHS)
+        Dim dtAutoComplete As New DataTable
         dadapter.Fill(dtAutoComplete)
         ObrezaCode = (From row In dtAutoComplete Select row.Field(Of String)("Obreza Code")).ToArray
         ' Each call appends, so calling this twice adds every code again.
@@ -279,9 +281,9 @@ Last:
 
     Public Sub CBITEMAutocompleteSource()
         Dim rw As DataRow
-        connITCHS = New OleDb.OleDbConnection(itchsConstring)
-        dadapter = New OleDbDataAdapter("Select * from [Items]", connITCHS)
-        dtAutoComplete = New DataTable
+        Dim connITCHS As New OleDb.OleDbConnection(itchsConstring)
+        Dim dadapter As New OleDbDataAdapter("Select * from [Items]", connITCHS)
+        Dim dtAutoComplete As New DataTable
         dadapter.Fill(dtAutoComplete)
         For Each rw In dtAutoComplete.Rows
             ' Each call appends descriptions to ms2 without clearing it first.

@@ -675,6 +675,8 @@ Partial Public Class Obreza
                 ' Elapsed time is counted in whole seconds from the button click, including the
                 ' file copy.
                 Dim result As Long = DateDiff(DateInterval.Second, dt4, dt5)
+                ' Totals are taken over every row found, not only the first window in dtMain.
+                Dim dtTotals As DataTable = FilterID(1, rowcount, rowcount, query, ToolStripStatusLabel4)
 
                 ' When ToolStripButton11 is checked, totals go to the separate fnw form; otherwise
                 ' they go to Label3 and the status bar.
@@ -689,28 +691,28 @@ Partial Public Class Obreza
 
                             If _currencyval = "USD" Then
 
-                                ' Totals read dtMain columns named "Value in ...", not the
+                                ' Totals read dtTotals columns named "Value in ...", not the
                                 ' [Value(INR)] names of the month tables. They are rounded to 2
                                 ' decimal places.
-                                fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtMain.Compute("Sum([Value in US Dollar])", ""), 2)
+                                fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtTotals.Compute("Sum([Value in US Dollar])", ""), 2)
 
                             ElseIf _currencyval = "EURO" Then
 
-                                fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtMain.Compute("Sum([Value in EURO])", ""), 2)
+                                fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtTotals.Compute("Sum([Value in EURO])", ""), 2)
 
                             Else
 
                                 ' For currencies other than USD and EURO, the column name is built
-                                ' from ComboBox2.Text, so dtMain must hold a column "Value in "
+                                ' from ComboBox2.Text, so dtTotals must hold a column "Value in "
                                 ' plus that exact text.
-                                fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtMain.Compute("Sum([Value in " + ComboBox2.Text + "])", ""), 2)
+                                fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtTotals.Compute("Sum([Value in " + ComboBox2.Text + "])", ""), 2)
 
 
                             End If
 
                         Else
 
-                            fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2)
+                            fnw.Label1.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2)
 
                         End If
 
@@ -728,17 +730,17 @@ Partial Public Class Obreza
                             If _currencyval = "USD" Then
 
                                 Label3.Visible = True
-                                Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtMain.Compute("Sum([Value in US Dollar])", ""), 2)
+                                Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtTotals.Compute("Sum([Value in US Dollar])", ""), 2)
 
                             ElseIf _currencyval = "EURO" Then
 
                                 Label3.Visible = True
-                                Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtMain.Compute("Sum([Value in EURO])", ""), 2)
+                                Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtTotals.Compute("Sum([Value in EURO])", ""), 2)
 
                             Else
 
                                 Label3.Visible = True
-                                Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtMain.Compute("Sum([Value in " + ComboBox2.Text + "])", ""), 2)
+                                Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2) & Environment.NewLine & "Total " & type & " in " & ComboBox2.Text & " = " & Math.Round(dtTotals.Compute("Sum([Value in " + ComboBox2.Text + "])", ""), 2)
 
 
                             End If
@@ -746,7 +748,7 @@ Partial Public Class Obreza
                         Else
 
                             Label3.Visible = True
-                            Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtMain.Compute("Sum([Value in Indian Rupees])", ""), 2)
+                            Label3.Text = "Total " & type + " in INR = Rs. " & Math.Round(dtTotals.Compute("Sum([Value in Indian Rupees])", ""), 2)
 
                         End If
 

@@ -496,8 +496,7 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
-        Dim itc As New frmITC
-        itc.ShowDialog()
+        Button5_Click(sender, e)
     End Sub
 
 End Class

@@ -401,6 +401,7 @@ Partial Public Class Obreza
 
         Value = 0
         Value2 = 0
+        Button13_Click(sender, e)
 
         SplitContainer2.Panel1MinSize = 125
         ' Gives Panel2 all the remaining height, which pins the splitter at 125. For example, a

@@ -289,7 +289,7 @@ Partial Class Obreza
         Me.GroupBox1.Controls.Add(Me.TableLayoutPanel3)
         Me.FlowLayoutPanel4 = New FlowLayoutPanel With {.Name = "FlowLayoutPanel4", .Location = New Point(438, 94), .Size = New Size(240, 30)}
         Me.Button13 = New Button With {.Name = "Button13", .Text = "Clear", .AutoSize = True}
-        Me.Label13 = New Label With {.Name = "Label13", .AutoSize = True, .MaximumSize = New Size(180, 0)}
+        Me.Label13 = New Label With {.Name = "Label13", .AutoSize = True, .MaximumSize = New Size(150, 0)}
         Me.FlowLayoutPanel4.Controls.AddRange(New Control() {Me.Button13, Me.Label13})
 
         Me.GroupBox4 = New GroupBox With {.Name = "GroupBox4", .Text = "Countries and Ports", .Location = New Point(681, 0), .Size = New Size(474, 122)}
