@@ -3,6 +3,7 @@ Public Class MonthYear
     Dim da As New OleDb.OleDbDataAdapter
 
     Private Sub MonthYear_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        SearchCheck = False
         eyear.Items.Clear()
         syear.Items.Clear()
         emonth.Items.Clear()
@@ -59,6 +60,7 @@ Public Class MonthYear
             Exit Sub
         End Try
 
+        SearchCheck = True
         Me.Close()
     End Sub
 

@@ -64,7 +64,7 @@ Partial Public Class Obreza
             DataGridView1.Columns("Indian Port").Visible = False
         End If
         If (tblrow(0)("Party").ToString = "0") Then
-            DataGridView1.Columns("ParName").Visible = False
+            DataGridView1.Columns("Parname").Visible = False
         End If
         If (tblrow(0)("Shipper").ToString = "0") Then
             DataGridView1.Columns("Shippers Name").Visible = False

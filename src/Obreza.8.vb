@@ -620,10 +620,9 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub mode_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mode.SelectedIndexChanged
-        ' Index 0 leaves TMode at its previous value. Any other mode is stored with its spaces
-        ' removed.
+        ' Index 0 (all modes) clears TMode. Any other mode is stored with its spaces removed.
+        TMode = ""
         If mode.SelectedIndex > 0 Then
-            TMode = ""
             TMode = mode.Text
             If (mode.Text.Contains(" ")) Then
                 TMode = TMode.Replace(" ", "")

@@ -258,9 +258,8 @@ Public Class frmPrefSearch
             ' If() turns a field that is still Nothing into "", so an empty string is stored
             ' instead of a null.
             cmdsearch.Parameters.AddWithValue("?", If(_Mode, ""))
-            ' _currency holds the short code from ComboBox4, not the display text. Picking INR
-            ' after another currency keeps the earlier code.
-            cmdsearch.Parameters.AddWithValue("?", If(_currency, ""))
+            ' The currency is stored by its display name, as View Data reads it. INR is stored as "".
+            cmdsearch.Parameters.AddWithValue("?", If(ComboBox4.SelectedIndex > 0, ComboBox4.Text, ""))
             cmdsearch.Parameters.AddWithValue("?", If(_countryname, ""))
             cmdsearch.Parameters.AddWithValue("?", If(_portname, ""))
             If connObreza.State.ToString = "Open" Then connObreza.Close()
@@ -508,7 +507,7 @@ Public Class frmPrefSearch
                 cmdsearch.Parameters.AddWithValue("?", itc_code)
                 cmdsearch.Parameters.AddWithValue("?", item_des)
                 cmdsearch.Parameters.AddWithValue("?", If(_Mode, ""))
-                cmdsearch.Parameters.AddWithValue("?", If(_currency, ""))
+                cmdsearch.Parameters.AddWithValue("?", If(ComboBox4.SelectedIndex > 0, ComboBox4.Text, ""))
                 cmdsearch.Parameters.AddWithValue("?", If(_countryname, ""))
                 cmdsearch.Parameters.AddWithValue("?", If(_portname, ""))
                 If connObreza.State.ToString = "Open" Then connObreza.Close()
@@ -620,6 +619,7 @@ Public Class frmPrefSearch
         ' Saved fields are read by position from dt_ss, so these indexes follow the column order
         ' SELECT * returns for SavedQuery. dt_ss is indexed by grid row, which assumes the grid
         ' shows rows in dt_ss order.
+        QType = dt_ss(DataGridView1.CurrentCell.RowIndex)(1).ToString
         QITC = dt_ss(DataGridView1.CurrentCell.RowIndex)(2).ToString
         QProduct = dt_ss(DataGridView1.CurrentCell.RowIndex)(3).ToString
         If dt_ss(DataGridView1.CurrentCell.RowIndex)(4).ToString <> "" Then

@@ -22,56 +22,54 @@ Public Class frmsavesearch
             ' corrupted-data message.
             Dim SearchNo As String = Me.DataGridView1.Item(0, Me.DataGridView1.CurrentCell.RowIndex).Value
             Dim RecombCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=SaveSearch.accdb")
-            ' With the main grid empty there is no prompt, and [Search] is read as it stands,
-            ' without recreating the temp file or copying the saved table in.
+            ' The temp database is always rebuilt from a copy of dll\db.dll, so each view
+            ' starts from that template. Only a missing file is handled here; other IO
+            ' errors reach the outer Catch.
+            If System.IO.File.Exists(System.IO.Path.GetTempPath() + "tempEI.accdb") = True Then
+                Try
+                    System.IO.File.Delete(System.IO.Path.GetTempPath() + "tempEI.accdb")
+                    Dim file As System.IO.FileInfo = New System.IO.FileInfo(Application.StartupPath + "\dll\db.dll")
+                    file.CopyTo(System.IO.Path.Combine(System.IO.Path.GetTempPath, "tempEI.accdb"), True)
+                Catch ex As System.IO.FileNotFoundException
+                    MessageBox.Show(ex.Message)
+                    Exit Sub
+                End Try
+            Else
+                Try
+                    Dim file As System.IO.FileInfo = New System.IO.FileInfo(Application.StartupPath + "\dll\db.dll")
+                    file.CopyTo(System.IO.Path.Combine(System.IO.Path.GetTempPath, "tempEI.accdb"), True)
+                Catch ex As System.IO.FileNotFoundException
+                    MessageBox.Show(ex.Message)
+                    Exit Sub
+                End Try
+            End If
+
+
+            ' The description column name depends on type. For example, type "Import"
+            ' selects [Imported Product Description].
+            Dim fldSearch As String = "[Date],[ITC HS Code] as [ItemNo], [" + type + "ed Product Description] as [ItemDes],[Quantity] as [Qty],[Unit]," + _
+                           "[Value in Indian Rupees] as [Value(INR)],[Value in US Dollar] as [Value($USD)], [Value in Euro] as [Value(€Euro)], [Rate in Indian Rupees] as [Rate(INR)], [Rate in US Dollar] as [Rate($USD)], [Rate in Euro] as [Rate(€Euro)], [Foreign Port] as [Fport], " + _
+                           "[Foreign Country] as [CountName], [Indian Port] as [Port], [Mode], [ParName],[Shippers Name], [Month], [Year], [Basic Duty] as [Duty], [Total Duty], [Total Value With Duty], [Rate With Duty]"
+            ' Appends the saved table's rows into [Search] inside the temp file, with
+            ' columns renamed to the grid's names.
+            command1 = New OleDbCommand("INSERT INTO [Search] IN '" & System.IO.Path.GetTempPath & "tempEI.accdb' Select " & fldSearch & " from [" + SearchNo + "]", RecombCon)
+            Try
+                RecombCon.Open()
+                command1.ExecuteNonQuery()
+                RecombCon.Close()
+            Catch ex As Exception
+
+            Finally
+                RecombCon.Close()
+                RecombCon.Dispose()
+                command1.Dispose()
+                GC.Collect()
+            End Try
+
+            ' With the main grid empty there is no prompt.
             If Not Obreza.DataGridView1.RowCount = 0 Then
                 Dim myresult As DialogResult = MessageBox.Show("Some data in displayed in the current form." + Environment.NewLine + "If you wish to view the data in the same window click [YES]" + Environment.NewLine + "If you wish to view the data in the new window click [NO]", "", MessageBoxButtons.YesNo)
                 If myresult = Windows.Forms.DialogResult.Yes Then
-
-                    ' The temp database is always rebuilt from a copy of dll\db.dll, so each view
-                    ' starts from that template. Only a missing file is handled here; other IO
-                    ' errors reach the outer Catch.
-                    If System.IO.File.Exists(System.IO.Path.GetTempPath() + "tempEI.accdb") = True Then
-                        Try
-                            System.IO.File.Delete(System.IO.Path.GetTempPath() + "tempEI.accdb")
-                            Dim file As System.IO.FileInfo = New System.IO.FileInfo(Application.StartupPath + "\dll\db.dll")
-                            file.CopyTo(System.IO.Path.Combine(System.IO.Path.GetTempPath, "tempEI.accdb"), True)
-                        Catch ex As System.IO.FileNotFoundException
-                            MessageBox.Show(ex.Message)
-                            Exit Sub
-                        End Try
-                    Else
-                        Try
-                            Dim file As System.IO.FileInfo = New System.IO.FileInfo(Application.StartupPath + "\dll\db.dll")
-                            file.CopyTo(System.IO.Path.Combine(System.IO.Path.GetTempPath, "tempEI.accdb"), True)
-                        Catch ex As System.IO.FileNotFoundException
-                            MessageBox.Show(ex.Message)
-                            Exit Sub
-                        End Try
-                    End If
-
-
-                    ' The description column name depends on type. For example, type "Import"
-                    ' selects [Imported Product Description].
-                    Dim fldSearch As String = "[Date],[ITC HS Code] as [ItemNo], [" + type + "ed Product Description] as [ItemDes],[Quantity] as [Qty],[Unit]," + _
-                                   "[Value in Indian Rupees] as [Value(INR)],[Value in US Dollar] as [Value($USD)], [Value in Euro] as [Value(€Euro)], [Rate in Indian Rupees] as [Rate(INR)], [Rate in US Dollar] as [Rate($USD)], [Rate in Euro] as [Rate(€Euro)], [Foreign Port] as [Fport], " + _
-                                   "[Foreign Country] as [CountName], [Indian Port] as [Port], [Mode], [ParName],[Shippers Name], [Month], [Year], [Basic Duty] as [Duty], [Total Duty], [Total Value With Duty], [Rate With Duty]"
-                    ' Appends the saved table's rows into [Search] inside the temp file, with
-                    ' columns renamed to the grid's names.
-                    command1 = New OleDbCommand("INSERT INTO [Search] IN '" & System.IO.Path.GetTempPath & "tempEI.accdb' Select " & fldSearch & " from [" + SearchNo + "]", RecombCon)
-                    Try
-                        RecombCon.Open()
-                        command1.ExecuteNonQuery()
-                        RecombCon.Close()
-                    Catch ex As Exception
-
-                    Finally
-                        RecombCon.Close()
-                        RecombCon.Dispose()
-                        command1.Dispose()
-                        GC.Collect()
-                    End Try
-
                     Try
                         Obreza.TabControl1.Visible = False
                         Obreza.TabControl2.Visible = False
@@ -105,8 +103,6 @@ Public Class frmsavesearch
                     End Try
 
                 ElseIf myresult = Windows.Forms.DialogResult.No Then
-                    ' Reads [Search] as it stands. The saved table is copied in only on the Yes
-                    ' branch.
                     Dim newWindow As New frmNewWindow
                     newWindow.Label1.Text = ""
                     newWindow.Button1.Visible = False
@@ -117,7 +113,7 @@ Public Class frmsavesearch
                     dadapter = New OleDb.OleDbDataAdapter("Select " & query & " from [Search]", searchData)
                     dadapter.Fill(dtMain)
                     newWindow.dgv1.DataSource = dtMain
-                    newWindow.tsl1.Text = "Total No. of Entries : " & dtMain.Rows.Count - 1
+                    newWindow.tsl1.Text = "Total No. of Entries : " & dtMain.Rows.Count
                     newWindow.dgv1.DataSource = dtMain
                     newWindow.TopMost = True
                     newWindow.Show()

@@ -75,6 +75,17 @@ Namespace Global.System.Data.OleDb
             Return New OleDbDataReader(Sql(CommandText).ExecuteReader(behavior))
         End Function
 
+        ' The program's own readers take their rows at once, so an open one holds no lock on the file:
+        ' in Access an open reader does not keep another connection from writing.
+        Public Shadows Function ExecuteReader() As OleDbDataReader
+            Dim ds As New DataSet With {.EnforceConstraints = False}
+            Dim t = ds.Tables.Add()
+            Using r = Sql(CommandText).ExecuteReader()
+                If r.FieldCount > 0 Then t.Load(r)
+            End Using
+            Return New OleDbDataReader(t.CreateDataReader())
+        End Function
+
         Public Overrides Function ExecuteScalar() As Object
             Using cmd = Sql(CommandText)
                 Return cmd.ExecuteScalar()

@@ -86,6 +86,7 @@ Public Module UI
                                           ' Application.Exit (the program's Exit) ends a loop: the next runs on this same
                                           ' thread, to which Mono's WindowsFormsSynchronizationContext posts for good.
                                           Do
+                                              Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext)
                                               Application.Run()
                                           Loop
                                       End Sub)

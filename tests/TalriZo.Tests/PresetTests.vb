@@ -1,0 +1,267 @@
+''' <summary>Jobs 16 to 20: saved searches, query presets, search preferences and options.</summary>
+Public Class PresetTests
+    ''' <summary>Searches once the last search's history is written (else the search throws).</summary>
+    Private Shared Sub Search(code As String)
+        Dim busy = True
+        For k = 1 To 50
+            UI.Run(Sub() busy = Main.bgw_HistoryUpdate.IsBusy)
+            If Not busy Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        UI.Run(Sub()
+                   Main.Button6.PerformClick()
+                   Main.TextBox1.Text = code
+                   Main.Button1.PerformClick()
+               End Sub)
+    End Sub
+
+    ''' <summary>Saves a preset from the main form (Save Query, Yes).</summary>
+    Private Shared Sub SavePreset(code As String, Optional import As Boolean = False)
+        UI.Answer("Yes")
+        UI.Run(Sub()
+                   Main.Button6.PerformClick()
+                   Main.RadioButton2.Checked = import
+                   Main.TextBox1.Text = code
+                   Main.ToolStripButton7.PerformClick()
+                   Main.Button6.PerformClick()
+               End Sub)
+    End Sub
+
+    Private Shared Sub Click(item As Func(Of ToolStripItem))
+        UI.Run(Sub() item().PerformClick())
+    End Sub
+
+    Private Shared Function Col(g As DataGridView, name As String) As String()
+        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(name).Value)).ToArray
+    End Function
+
+    ''' <summary>A column of the main grid, then Reset.</summary>
+    Private Shared Function Grid(name As String) As String()
+        Dim values As String() = Nothing
+        UI.Run(Sub()
+                   values = Col(Main.DataGridView1, name)
+                   Main.Button6.PerformClick()
+               End Sub)
+        Return values
+    End Function
+
+    Private Shared Function Newest(table As String) As DataRow
+        Return Db("imsDB.accdb", "select * from [" & table & "] order by [ID] desc").Rows(0)
+    End Function
+
+    Private Shared Sub Pick(id As String)
+        UI.Answer(Sub(f)
+                      Dim g = CType(f, frmsavesearch).DataGridView1
+                      g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = id).Cells(0)
+                  End Sub)
+    End Sub
+
+    ''' <summary>Job 16: refused with nothing searched; else [SavedSearch] row and table SearchN, N = newest's + 1.</summary>
+    <Fact>
+    Public Sub SaveSearchStoresNextSearchNAndItsRows()
+        Shown.Clear()
+        UI.Answer("OK")
+        UI.Run(Sub()
+                   Main.Button6.PerformClick()
+                   Main.ToolStripButton6.PerformClick()
+               End Sub)
+        Assert.Contains(Shown, Function(s) s.Contains("No Data has been searched"))
+        Db("imsDB.accdb", "insert into [SavedSearch] ([SearchID]) values ('Search9')")
+        Search("10063020")
+        UI.Answer("Yes", "OK", "OK")
+        Click(Function() Main.ToolStripButton6)
+        Dim row = Newest("SavedSearch")
+        Assert.Equal("Search10", row("SearchID"))
+        Assert.StartsWith("Export, Chapter - 10063020,  Mode - All,", CStr(row("SearchParameters")))
+        Dim saved = Db("SaveSearch.accdb", "select [Foreign Country] from [Search10]").AsEnumerable.Select(Function(r) CStr(r(0)))
+        Assert.Equal(Grid("Foreign Country"), saved)
+        Db("imsDB.accdb", "delete from [SavedSearch] where [SearchID] = 'Search9'")
+    End Sub
+
+    ''' <summary>Job 17: shown in a new window (No) and the main grid (Yes); deleted with its table; not Search1.</summary>
+    <Fact>
+    Public Sub SavedSearchShowsInNewWindowAndMainGridAndDeletes()
+        Dim sample = Db("SaveSearch.accdb", "select [ITC HS Code] from [Search1]").AsEnumerable.Select(Function(r) CStr(r(0))).ToArray
+        Search("61091000")
+        Pick("Search1")
+        UI.Answer("View Selected", "No")
+        Click(Function() Main.ToolStripMenuItem4)
+        UI.Run(Sub()
+                   Dim w = Application.OpenForms.OfType(Of frmNewWindow).Last
+                   Assert.Equal(sample, Col(w.dgv1, "ITC HS Code"))
+                   Assert.Equal("Total No. of Entries : " & sample.Length, w.tsl1.Text)
+                   w.Close()
+               End Sub)
+        Pick("Search1")
+        UI.Answer("View Selected", "Yes", "OK", "Yes", "OK", "OK")
+        Click(Function() Main.ToolStripMenuItem4)
+        Click(Function() Main.ToolStripButton6)
+        Dim id = CStr(Newest("SavedSearch")("SearchID"))
+        Assert.Equal(sample, Grid("ITC HS Code"))
+        Shown.Clear()
+        UI.Answer("Delete Save Data")
+        Pick("Search1")
+        UI.Answer("Delete Save Data", "OK", "Cancel")
+        Click(Function() Main.ToolStripMenuItem4)
+        Assert.Empty(Db("imsDB.accdb", "select * from [SavedSearch] where [SearchID] = '" & id & "'").Rows)
+        Assert.Empty(Db("SaveSearch.accdb", "select * from sqlite_master where [name] = '" & id & "'").Rows)
+        Assert.Contains(Shown, Function(s) s.Contains("This is sample search data. This cannot be deleted."))
+        Assert.Single(Db("imsDB.accdb", "select * from [SavedSearch] where [SearchID] = 'Search1'").Rows)
+    End Sub
+
+    ''' <summary>Job 18: refused without criteria; Yes stores the form's criteria; No opens the preferences.</summary>
+    <Fact>
+    Public Sub SaveQueryStoresFormCriteriaOrOpensPreferences()
+        Shown.Clear()
+        UI.Answer("OK", "Yes")
+        UI.Run(Sub()
+                   Main.Button6.PerformClick()
+                   Main.ToolStripButton7.PerformClick()
+                   Main.mode.SelectedIndex = 3
+                   Main.Button6.PerformClick()
+                   Main.RadioButton2.Checked = True
+                   Main.TextBox1.Text = "8471"
+                   Main.ListBox1.SelectedItem = "China"
+                   Main.ComboBox2.SelectedItem = "US Dollar"
+                   Main.ToolStripButton7.PerformClick()
+               End Sub)
+        Assert.Contains(Shown, Function(s) s.Contains("Please select atleast one query parameter"))
+        Dim row = Newest("SavedQuery")
+        Assert.Equal({"Import", "8471", "", "", "US Dollar", "China", ""},
+                     {"Type", "ITCCode", "ItemDescription", "Mode", "Currency", "Country", "Port"}.Select(Function(c) CStr(row(c))))
+        UI.Answer("No", "Close")
+        Click(Function() Main.ToolStripButton7)
+        Assert.Contains(Shown, Function(s) s.StartsWith("Save your preferred Query Values"))
+        Assert.Equal(row("ID"), Newest("SavedQuery")("ID"))
+    End Sub
+
+    ''' <summary>Job 19: a preset saved in the preferences form is listed first, updated and deleted.</summary>
+    <Fact>
+    Public Sub PreferencesSaveUpdateAndDeletePresets()
+        Dim listed As New List(Of String), rows As New List(Of DataRow)
+        Dim look = Sub(f As Form)
+                       listed.Add(CStr(CType(f, frmPrefSearch).DataGridView1.Item("ITCCode", 0).Value))
+                       rows.Add(Newest("SavedQuery"))
+                   End Sub
+        UI.Answer(Sub(f)
+                      Dim p = CType(f, frmPrefSearch)
+                      p.ComboBox1.SelectedIndex = 1
+                      p.TextBox1.Text = "8471"
+                      p.lbCountry.SelectedItem = "China"
+                      p.ComboBox4.SelectedItem = "US Dollar"
+                  End Sub)
+        UI.Answer("Save", "Save", "Yes")
+        UI.Answer(Sub(f)
+                      look(f)
+                      CType(f, frmPrefSearch).TextBox1.Text = "8517"
+                  End Sub)
+        UI.Answer("Update Selected", "Yes")
+        UI.Answer(look)
+        UI.Answer("Delete Selected", "Yes")
+        UI.Answer(look)
+        UI.Answer("Close")
+        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        Assert.Equal({"8471", "8517", CStr(rows(2)("ITCCode"))}, listed)
+        Assert.Equal({"Import", "US Dollar", "China"}, {rows(0)("Type"), rows(0)("Currency"), rows(0)("Country")})
+        Assert.Equal({rows(0)("ID"), "8517", "US Dollar"}, {rows(1)("ID"), rows(1)("ITCCode"), rows(1)("Currency")})
+        Assert.NotEqual(rows(0)("ID"), rows(2)("ID"))
+    End Sub
+
+    ''' <summary>Job 19: View Data shows a main-form preset's rows and total over chosen and latest months.</summary>
+    <Fact>
+    Public Sub PresetDataShowsOverChosenRangeAndLatestMonth()
+        SavePreset("8471", import:=True)
+        For Each months In {"Continue >>", "Search Last Month"}
+            UI.Answer("View Data", "Cancel", "View Data", months)
+            Click(Function() Main.SearchPreferenceToolStripMenuItem)
+            Dim total As String = Nothing
+            UI.Run(Sub() total = Main.Label3.Text)
+            Assert.Equal("Total Import in INR = Rs. 33500000", total)
+            Assert.Equal({"84713010", "84713010"}, Grid("ITC HS Code"))
+        Next
+    End Sub
+
+    ''' <summary>View Data: a field's values are OR'ed prefixes, fields AND'ed; the currency adds its column.</summary>
+    <Fact>
+    Public Sub PresetWhereJoinsValuesWithOrAndFieldsWithAnd()
+        UI.Answer(Sub(f)
+                      Dim p = CType(f, frmPrefSearch)
+                      p.TextBox1.Text = "1006,6109"
+                      p.ComboBox2.SelectedItem = "Sea"
+                      For Each c In {"United Kingdom", "United States", "Japan"}
+                          p.lbCountry.SelectedItem = c
+                      Next
+                      p.ComboBox4.SelectedItem = "European Euro"
+                  End Sub)
+        UI.Answer("Save", "Save", "Yes", "View Data", "Continue >>")
+        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        UI.Run(Sub() Assert.Equal(Col(Main.DataGridView1, "Value in Euro"), Col(Main.DataGridView1, "Value in European Euro")))
+        Assert.Equal({"United States", "United Kingdom"}, Grid("Foreign Country"))
+    End Sub
+
+    ''' <summary>MonthYear refuses reversed ranges (and nothing runs); months without files are skipped.</summary>
+    <Fact>
+    Public Sub MonthYearRefusesReversedRangesAndSkipsMissingMonths()
+        SavePreset("10063020")
+        Dim range = Sub(sy As String, sm As String, ey As String, em As String)
+                        UI.Answer("View Data")
+                        UI.Answer(Sub(f)
+                                      Dim m = CType(f, MonthYear)
+                                      m.syear.SelectedIndex = m.syear.FindStringExact(sy)
+                                      m.eyear.SelectedIndex = m.eyear.FindStringExact(ey)
+                                      m.smonth.SelectedIndex = m.smonth.FindStringExact(sm)
+                                      m.emonth.SelectedIndex = m.emonth.FindStringExact(em)
+                                  End Sub)
+                        UI.Answer("Continue >>")
+                    End Sub
+        UI.Answer("View Data", "Search Last Month")
+        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        Grid("Date")
+        Shown.Clear()
+        range("2021", "December", "2020", "December")
+        UI.Answer("OK")
+        range("2021", "December", "2021", "January")
+        UI.Answer("OK", "Close")
+        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        Assert.Empty(Grid("Date"))
+        Assert.Contains(Shown, Function(s) s.Contains("Starting Year does not come after ending year"))
+        Assert.Contains(Shown, Function(s) s.Contains("Starting Month does not come after ending month"))
+        range("2020", "January", "2021", "December")
+        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        Assert.Equal({"10063020", "10063020"}, Grid("ITC HS Code"))
+    End Sub
+
+    ''' <summary>Job 20: options are saved, read back and applied (columns, summary); Default Values.</summary>
+    <Fact>
+    Public Sub OptionsAreSavedReadBackAndApplied()
+        UI.Answer(Sub(f)
+                      Dim o = CType(f, frmOptions)
+                      For Each c In {o.chkIItemDes, o.chkIParName, o.chkIYear, o.CheckBox1, o.CheckBox2}
+                          c.Checked = False
+                      Next
+                  End Sub)
+        UI.Answer("OK")
+        Click(Function() Main.ToolStripButton2)
+        Assert.Equal({0L, 0L, 0L, 1L, 0L, 0L}, Db("Obreza.accdb", "select [ItemDes], [Party], [Year], [Date], " &
+            "(select [msgState] from [AppSettings]), (select [SummaryState] from [SummarySettings]) from [ImpField]").Rows(0).ItemArray)
+        Search("10063020")
+        UI.Run(Sub() Assert.True(Main.FlowLayoutPanel5.Visible))
+        SavePreset("10063020")
+        UI.Answer("View Data", "Search Last Month")
+        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        UI.Run(Sub()
+                   Dim hidden = Main.DataGridView1.Columns.Cast(Of DataGridViewColumn).Where(Function(c) Not c.Visible).Select(Function(c) c.Name)
+                   Assert.Equal({"Exported Product Description", "Parname", "Year"}, hidden)
+                   Main.Button6.PerformClick()
+                   Main.OptionsToolStripMenuItem.PerformClick()
+                   Dim o = Application.OpenForms.OfType(Of frmOptions).Last
+                   Assert.Equal({False, False, True, False, False}, {o.chkIItemDes.Checked, o.chkIYear.Checked, o.chkIDate.Checked, o.CheckBox1.Checked, o.CheckBox2.Checked})
+                   o.Button2.PerformClick()
+                   o.CheckBox1.Checked = True
+                   o.CheckBox2.Checked = True
+                   o.Button1.PerformClick()
+               End Sub)
+        Assert.All(Db("Obreza.accdb", "select * from [ImpField]").Rows(0).ItemArray, Sub(v) Assert.Equal(1L, v))
+        Assert.Equal(1L, Db("Obreza.accdb", "select [msgState] from [AppSettings]").Rows(0)(0))
+    End Sub
+End Class
