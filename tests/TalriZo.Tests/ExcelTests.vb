@@ -6,6 +6,8 @@ Public Class ExcelTests
     Private Sub Search()
         UI.Run(Sub()
                    Main.Button6.PerformClick()
+                   Main.smonth.Text = "December"
+                   Main.emonth.Text = "December"
                    Main.YearWiseViewToolStripMenuItem.PerformClick()
                    If Main.YearWiseViewToolStripMenuItem.Checked Then Main.YearWiseViewToolStripMenuItem.PerformClick()
                    Main.TextBox1.Text = "61091000"

@@ -85,6 +85,8 @@ Public Class HistoryTests
         Dim before = LastId("BookMark")
         UI.Run(Sub()
                    Main.Button6.PerformClick()
+                   Main.smonth.Text = "December"
+                   Main.emonth.Text = "December"
                    Main.TextBox1.Text = "10063020"
                    Main.ListBox1.SetSelected(Main.ListBox1.Items.IndexOf("United Arab Emirates"), True)
                    Main.ListBox2.SetSelected(Main.ListBox2.Items.IndexOf("Mundra Sea"), True)
