@@ -132,6 +132,8 @@ Partial Public Class Obreza
         connObreza.Open()
         command1.ExecuteNonQuery()
         connObreza.Close()
+        ' The session's start, which Obreza_FormClosing measures AppDuration from.
+        dtstart(0)(1) = command1.Parameters(1).Value
         connObreza.Dispose()
         dadapter.Dispose()
         command1.Dispose()

@@ -332,7 +332,7 @@ Public Class frmPrefSearch
         lbCountry.ClearSelected()
         lbPort.ClearSelected()
 
-        val = DataGridView1.Item("type", DataGridView1.CurrentCell.RowIndex).Value.ToString
+        val = DataGridView1.Item("Type", DataGridView1.CurrentCell.RowIndex).Value.ToString
         If val = "Export" Then
             ComboBox1.SelectedIndex = 0
             QType = "Export"
@@ -372,8 +372,8 @@ Public Class frmPrefSearch
             ElseIf val = "Bahrain Dinar" Then
                 ComboBox4.Text = "Bahrain Dinar"
 
-            ElseIf val = "Canadian Dollar" Then
-                ComboBox4.Text = "Canadian Dollar"
+            ElseIf val = "Canadian Dollar ($)" Then
+                ComboBox4.Text = "Canadian Dollar ($)"
 
             ElseIf val = "Danish Kroner" Then
                 ComboBox4.Text = "Danish Kroner"

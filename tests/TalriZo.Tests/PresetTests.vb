@@ -31,6 +31,10 @@ Public Class PresetTests
         UI.Run(Sub() item().PerformClick())
     End Sub
 
+    Private Shared Sub Prefs()
+        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+    End Sub
+
     Private Shared Function Col(g As DataGridView, name As String) As String()
         Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(name).Value)).ToArray
     End Function
@@ -56,6 +60,13 @@ Public Class PresetTests
                   End Sub)
     End Sub
 
+    ''' <summary>Clicks a row of the preferences list, as a user does.</summary>
+    Private Shared Sub ClickRow(f As Form, row As Integer)
+        Dim g = CType(f, frmPrefSearch).DataGridView1
+        g.CurrentCell = g.Rows(row).Cells(1)
+        g.GetType.GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, row)})
+    End Sub
+
     ''' <summary>Job 16: refused with nothing searched; else [SavedSearch] row and table SearchN, N = newest's + 1.</summary>
     <Fact>
     Public Sub SaveSearchStoresNextSearchNAndItsRows()
@@ -72,16 +83,22 @@ Public Class PresetTests
         Click(Function() Main.ToolStripButton6)
         Dim row = Newest("SavedSearch")
         Assert.Equal("Search10", row("SearchID"))
-        Assert.StartsWith("Export, Chapter - 10063020,  Mode - All,", CStr(row("SearchParameters")))
+        Assert.Equal("Export, Chapter - 10063020,  Mode - All,December,2021 to December,2021", row("SearchParameters"))
         Dim saved = Db("SaveSearch.accdb", "select [Foreign Country] from [Search10]").AsEnumerable.Select(Function(r) CStr(r(0)))
         Assert.Equal(Grid("Foreign Country"), saved)
-        Db("imsDB.accdb", "delete from [SavedSearch] where [SearchID] = 'Search9'")
     End Sub
 
-    ''' <summary>Job 17: shown in a new window (No) and the main grid (Yes); deleted with its table; not Search1.</summary>
+    ''' <summary>Job 17: shown in the main grid (if empty, or on Yes) or a new window (No); deleted; not Search1.</summary>
     <Fact>
     Public Sub SavedSearchShowsInNewWindowAndMainGridAndDeletes()
         Dim sample = Db("SaveSearch.accdb", "select [ITC HS Code] from [Search1]").AsEnumerable.Select(Function(r) CStr(r(0))).ToArray
+        Pick("Search1")
+        UI.Answer("View Selected")
+        UI.Run(Sub()
+                   Main.Button6.PerformClick()
+                   Main.ToolStripMenuItem4.PerformClick()
+               End Sub)
+        Assert.Equal(sample, Grid("ITC HS Code"))
         Search("61091000")
         Pick("Search1")
         UI.Answer("View Selected", "No")
@@ -135,7 +152,7 @@ Public Class PresetTests
         Assert.Equal(row("ID"), Newest("SavedQuery")("ID"))
     End Sub
 
-    ''' <summary>Job 19: a preset saved in the preferences form is listed first, updated and deleted.</summary>
+    ''' <summary>Job 19: a preset saved in the preferences form is listed, clicked (fills the form), updated, deleted.</summary>
     <Fact>
     Public Sub PreferencesSaveUpdateAndDeletePresets()
         Dim listed As New List(Of String), rows As New List(Of DataRow)
@@ -153,6 +170,8 @@ Public Class PresetTests
         UI.Answer("Save", "Save", "Yes")
         UI.Answer(Sub(f)
                       look(f)
+                      ClickRow(f, CType(f, frmPrefSearch).DataGridView1.Rows.Count - 1)
+                      ClickRow(f, 0)
                       CType(f, frmPrefSearch).TextBox1.Text = "8517"
                   End Sub)
         UI.Answer("Update Selected", "Yes")
@@ -160,25 +179,49 @@ Public Class PresetTests
         UI.Answer("Delete Selected", "Yes")
         UI.Answer(look)
         UI.Answer("Close")
-        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        Prefs()
         Assert.Equal({"8471", "8517", CStr(rows(2)("ITCCode"))}, listed)
         Assert.Equal({"Import", "US Dollar", "China"}, {rows(0)("Type"), rows(0)("Currency"), rows(0)("Country")})
-        Assert.Equal({rows(0)("ID"), "8517", "US Dollar"}, {rows(1)("ID"), rows(1)("ITCCode"), rows(1)("Currency")})
+        Assert.Equal({rows(0)("ID"), "Import", "8517", "US Dollar", "China"}, {rows(1)("ID"), rows(1)("Type"), rows(1)("ITCCode"), rows(1)("Currency"), rows(1)("Country")})
         Assert.NotEqual(rows(0)("ID"), rows(2)("ID"))
     End Sub
 
-    ''' <summary>Job 19: View Data shows a main-form preset's rows and total over chosen and latest months.</summary>
+    ''' <summary>Job 19: View Data shows a main-form preset's rows and total over chosen and latest months;
+    ''' MonthYear refuses reversed ranges (and nothing runs) and skips months without files.</summary>
     <Fact>
     Public Sub PresetDataShowsOverChosenRangeAndLatestMonth()
         SavePreset("8471", import:=True)
         For Each months In {"Continue >>", "Search Last Month"}
             UI.Answer("View Data", "Cancel", "View Data", months)
-            Click(Function() Main.SearchPreferenceToolStripMenuItem)
+            Prefs()
             Dim total As String = Nothing
             UI.Run(Sub() total = Main.Label3.Text)
             Assert.Equal("Total Import in INR = Rs. 33500000", total)
             Assert.Equal({"84713010", "84713010"}, Grid("ITC HS Code"))
         Next
+        Dim range = Sub(sy As String, sm As String, ey As String, em As String)
+                        UI.Answer("View Data")
+                        UI.Answer(Sub(f)
+                                      Dim m = CType(f, MonthYear)
+                                      m.syear.SelectedIndex = m.syear.FindStringExact(sy)
+                                      m.eyear.SelectedIndex = m.eyear.FindStringExact(ey)
+                                      m.smonth.SelectedIndex = m.smonth.FindStringExact(sm)
+                                      m.emonth.SelectedIndex = m.emonth.FindStringExact(em)
+                                  End Sub)
+                        UI.Answer("Continue >>")
+                    End Sub
+        Shown.Clear()
+        range("2021", "December", "2020", "December")
+        UI.Answer("OK")
+        range("2021", "December", "2021", "January")
+        UI.Answer("OK", "Close")
+        Prefs()
+        Assert.Empty(Grid("Date"))
+        Assert.Contains(Shown, Function(s) s.Contains("Starting Year does not come after ending year"))
+        Assert.Contains(Shown, Function(s) s.Contains("Starting Month does not come after ending month"))
+        range("2020", "January", "2021", "December")
+        Prefs()
+        Assert.Equal({"84713010", "84713010"}, Grid("ITC HS Code"))
     End Sub
 
     ''' <summary>View Data: a field's values are OR'ed prefixes, fields AND'ed; the currency adds its column.</summary>
@@ -194,41 +237,9 @@ Public Class PresetTests
                       p.ComboBox4.SelectedItem = "European Euro"
                   End Sub)
         UI.Answer("Save", "Save", "Yes", "View Data", "Continue >>")
-        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        Prefs()
         UI.Run(Sub() Assert.Equal(Col(Main.DataGridView1, "Value in Euro"), Col(Main.DataGridView1, "Value in European Euro")))
         Assert.Equal({"United States", "United Kingdom"}, Grid("Foreign Country"))
-    End Sub
-
-    ''' <summary>MonthYear refuses reversed ranges (and nothing runs); months without files are skipped.</summary>
-    <Fact>
-    Public Sub MonthYearRefusesReversedRangesAndSkipsMissingMonths()
-        SavePreset("10063020")
-        Dim range = Sub(sy As String, sm As String, ey As String, em As String)
-                        UI.Answer("View Data")
-                        UI.Answer(Sub(f)
-                                      Dim m = CType(f, MonthYear)
-                                      m.syear.SelectedIndex = m.syear.FindStringExact(sy)
-                                      m.eyear.SelectedIndex = m.eyear.FindStringExact(ey)
-                                      m.smonth.SelectedIndex = m.smonth.FindStringExact(sm)
-                                      m.emonth.SelectedIndex = m.emonth.FindStringExact(em)
-                                  End Sub)
-                        UI.Answer("Continue >>")
-                    End Sub
-        UI.Answer("View Data", "Search Last Month")
-        Click(Function() Main.SearchPreferenceToolStripMenuItem)
-        Grid("Date")
-        Shown.Clear()
-        range("2021", "December", "2020", "December")
-        UI.Answer("OK")
-        range("2021", "December", "2021", "January")
-        UI.Answer("OK", "Close")
-        Click(Function() Main.SearchPreferenceToolStripMenuItem)
-        Assert.Empty(Grid("Date"))
-        Assert.Contains(Shown, Function(s) s.Contains("Starting Year does not come after ending year"))
-        Assert.Contains(Shown, Function(s) s.Contains("Starting Month does not come after ending month"))
-        range("2020", "January", "2021", "December")
-        Click(Function() Main.SearchPreferenceToolStripMenuItem)
-        Assert.Equal({"10063020", "10063020"}, Grid("ITC HS Code"))
     End Sub
 
     ''' <summary>Job 20: options are saved, read back and applied (columns, summary); Default Values.</summary>
@@ -248,7 +259,7 @@ Public Class PresetTests
         UI.Run(Sub() Assert.True(Main.FlowLayoutPanel5.Visible))
         SavePreset("10063020")
         UI.Answer("View Data", "Search Last Month")
-        Click(Function() Main.SearchPreferenceToolStripMenuItem)
+        Prefs()
         UI.Run(Sub()
                    Dim hidden = Main.DataGridView1.Columns.Cast(Of DataGridViewColumn).Where(Function(c) Not c.Visible).Select(Function(c) c.Name)
                    Assert.Equal({"Exported Product Description", "Parname", "Year"}, hidden)

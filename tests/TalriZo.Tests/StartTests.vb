@@ -20,7 +20,7 @@ Public Class StartTests
         UI.Run(Sub() Main.ExitToolStripMenuItem.PerformClick())
         Dim row = Counter()
         Assert.True(Math.Abs((CDate(row("AppCT")) - Date.Now).TotalSeconds) < 60)
-        Assert.False(IsDBNull(row("AppDuration")))
+        Assert.InRange(CInt(row("AppDuration")), 0, 600)
     End Sub
 
     ''' <summary>The README's start: My.MyApplication shows the splash, then the main window, which counts the launch.</summary>
