@@ -206,6 +206,8 @@ Partial Public Class Obreza
         Dim dt As New DataTable
         Dim p As Integer
         listviewClear()
+        Label17.Text = Nothing
+        Button16.Visible = False
         Dim countryList As New List(Of String)
         Dim ItemList As New List(Of String)
         Dim pList As New List(Of String)
@@ -430,8 +432,8 @@ Partial Public Class Obreza
         main_query_string = "Select " & query & " from [Search] where [" & field1 & "] like ?"
         dadapter = New OleDb.OleDbDataAdapter(main_query_string, searchData)
         ' Only the first tab's rows are loaded. Its text is used as a prefix, so tab "84" matches
-        ' "84%". With an empty Search table there are no tabs, and TabPages(0) throws before the
-        ' MuoSi check below.
+        ' "84%". With an empty Search table there are no tabs, and nothing is loaded.
+        If TabControl1.TabPages.Count = 0 Then Exit Sub
         dadapter.SelectCommand.Parameters.AddWithValue("?", TabControl1.TabPages(0).Text & "%")
         dadapter.Fill(dtMain)
         DataGridView1.DataSource = dtMain

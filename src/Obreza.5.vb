@@ -105,12 +105,12 @@ Partial Public Class Obreza
                     ' the end. Only this default-folder copy overwrites an existing file.
                     fileToOpen.CopyTo(IO.Path.Combine(DefaultExcelPath.Substring(0, DefaultExcelPath.Length - ExcelSheetName.Length - 5), ExcelSheetName + ".xlsx"), True)
                 Else
-                    ' A chosen path is copied without overwrite, and OverwritePrompt is off. Only
-                    ' FileNotFoundException is caught here, and that case ends the export before
-                    ' any sheet is written.
+                    ' A chosen path is copied without overwrite, and OverwritePrompt is off. An
+                    ' existing file or a missing template ends the export before any sheet is
+                    ' written.
                     My.Computer.FileSystem.CopyFile(Application.StartupPath + "\dll\excel.dll", DefaultExcelPath)
                 End If
-            Catch ex As IO.FileNotFoundException
+            Catch ex As IO.IOException
                 MessageBox.Show(ex.Message)
                 Exit Sub
             End Try

@@ -127,7 +127,7 @@ Partial Public Class Obreza
 
             End If
 
-        Catch ex As FileNotFoundException
+        Catch ex As IOException
             MessageBox.Show(ex.Message)
             Exit Sub
         End Try

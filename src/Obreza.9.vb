@@ -66,7 +66,7 @@ Partial Public Class Obreza
             Me.Button13.Visible = True
         Else
             Me.Button13.Visible = False
-            Me.Label3.Text = ""
+            Me.Label13.Text = ""
         End If
     End Sub
 
@@ -394,6 +394,7 @@ Partial Public Class Obreza
             dtMain = New DataTable
             DataGridView1.DataSource = Nothing
             ' Single quotes are doubled for the literal, so "O'Hare" is sent as 'O''Hare%'.
+            If TabControl1.TabPages.Count = 0 Then Exit Sub
             main_query_string = "Select " & query & " from [Search] where [" & Field1 & "] like '" & TabControl1.TabPages.Item(0).Text.Replace("'", "''") & "%'"
 
             dadapter = New OleDbDataAdapter(main_query_string, searchData)

@@ -512,7 +512,7 @@ Public Class ObrezaRecordset
     Default Public Property FieldValue(ByVal columnIndex As Integer) As Object
         Get
             Try
-                Return dset.Tables(0).Rows(index).Item(columnIndex)
+                Return dtable.Rows(index).Item(columnIndex)
             Catch ex As Exception
                 Return Nothing
             End Try
