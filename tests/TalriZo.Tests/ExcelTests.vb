@@ -112,7 +112,31 @@ Public Class ExcelTests
         Assert.Contains(Shown, Function(s) s.Contains("File Has Been Saved Successfully"))
     End Sub
 
-    ''' <summary>Job 14: the reports window lists an export-all workbook; choosing it when its file is gone drops its row.</summary>
+    ''' <summary>Export-all to a chosen path that exists, from the button and the menu, shows why and writes nothing.</summary>
+    <Fact>
+    Public Sub ExportAllToAnExistingChosenPathShowsWhyAndWritesNothing()
+        Search()
+        Dim chosen = Path.Combine(Path.GetTempPath(), "talrizo-chosen.xlsx")
+        File.WriteAllText(chosen, "")
+        Try
+            For Each export In {({"No", "No"}, CType(Sub() Main.Button2.PerformClick(), Action)), ({"No"}, Sub() Main.ExportAllDataToolStripMenuItem.PerformClick())}
+                Shown.Clear()
+                UI.Answer(export.Item1)
+                UI.Answer(Sub(f)
+                              f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
+                              f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                          End Sub)
+                UI.Run(export.Item2)
+                Assert.Contains(Shown, Function(s) s.Contains("already exists"))
+                Assert.Equal(0L, New FileInfo(chosen).Length)
+            Next
+        Finally
+            File.Delete(chosen)
+        End Try
+    End Sub
+
+    ''' <summary>Job 14: the reports window lists an export-all workbook; choosing it reloads its rows into the grid;
+    ''' choosing it when its file is gone drops its row.</summary>
     <Fact>
     Public Sub ExcelReportsListsWorkbooksAndDropsVanishedOnes()
         Search()
@@ -125,6 +149,10 @@ Public Class ExcelTests
                    Dim item = frm.ListView1.Items.Cast(Of ListViewItem).Last
                    id = item.Text
                    Assert.Equal("Export - 61091000-December-2021-Ex.xlsx", item.SubItems(1).Text)
+                   Db(Path.Combine(Path.GetTempPath(), "tempEI.accdb"), "delete from [Search]")
+                   item.Selected = True
+                   Assert.Equal({"United States", "Japan"}, CType(Main.DataGridView1.DataSource, DataTable).AsEnumerable.Select(Function(r) r("Foreign Country").ToString))
+                   item.Selected = False
                    File.Delete(Book)
                    item.Selected = True
                    Assert.DoesNotContain(frm.ListView1.Items.Cast(Of ListViewItem), Function(i) i.Text = id)

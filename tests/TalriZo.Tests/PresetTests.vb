@@ -88,10 +88,16 @@ Public Class PresetTests
         Assert.Equal(Grid("Foreign Country"), saved)
     End Sub
 
-    ''' <summary>Job 17: shown in the main grid (if empty, or on Yes) or a new window (No); deleted; not Search1.</summary>
+    ''' <summary>Job 17: listed (no blank row); shown in the main grid (if empty, or on Yes) or a new window (No); deleted; not Search1.</summary>
     <Fact>
     Public Sub SavedSearchShowsInNewWindowAndMainGridAndDeletes()
         Dim sample = Db("SaveSearch.accdb", "select [ITC HS Code] from [Search1]").AsEnumerable.Select(Function(r) CStr(r(0))).ToArray
+        UI.Run(Sub()
+                   Using f As New frmsavesearch
+                       f.Show()
+                       Assert.Equal(Db("imsDB.accdb", "select * from [SavedSearch]").Rows.Count, f.DataGridView1.Rows.Count)
+                   End Using
+               End Sub)
         Pick("Search1")
         UI.Answer("View Selected")
         UI.Run(Sub()

@@ -23,6 +23,7 @@ Public Class RecordsetTests
         rs.Filter("[Year] = 2020")
         Assert.Equal(12L, rs.RecordsCount)
         Assert.Equal("January", rs("Month"))
+        Assert.Equal(rs("ID"), rs(0))
         rs.Filter("")
         Assert.Equal(36L, rs.RecordsCount)
 

@@ -127,7 +127,8 @@ Public Class SearchTests
         Next
     End Sub
 
-    '''<summary>Job 5: the dialog's filter (greater, strictly less, inclusive between) applies and shows; Button13 clears it.</summary>
+    '''<summary>Job 5: the dialog's filter (greater, strictly less, inclusive between) applies and shows; Button13 clears it, as a
+    ''' dialog that leaves no filter does (the totals stay).</summary>
     <Fact>
     Public Sub ValueFilterAppliesToNextSearchUntilCleared()
         Dim ports = Sub() Pick(Main.ListBox2, "Chennai Sea", "Nhava Sheva Sea")
@@ -153,6 +154,14 @@ Public Class SearchTests
                End Sub)
         Settle()
         Assert.Equal(5, Found().Length)
+        UI.Run(Sub()
+                   SetValueFilter("RadioButton2", "2000000")
+                   Dim totals = Main.Label3.Text
+                   SetValueFilter("RadioButton2", "abc")
+                   Assert.Equal("", Main.Label13.Text)
+                   Assert.False(Main.Button13.Visible)
+                   Assert.Equal(totals, Main.Label3.Text)
+               End Sub)
     End Sub
 
     '''<summary>Totals in a currency: the USD and Euro columns, or the rupee value over the month's rate.</summary>

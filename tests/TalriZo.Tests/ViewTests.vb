@@ -113,7 +113,8 @@ Public Class ViewTests
                End Sub)
     End Sub
 
-    ''' <summary>Chapter (next search) and the chapter item (at once) give one tab per two-digit chapter.</summary>
+    ''' <summary>Chapter (next search) and the chapter item (at once) give one tab per two-digit chapter; with no
+    ''' rows the two "Show Results by" items show no tab.</summary>
     <Fact>
     Public Sub ChapterTabsAreTwoDigitChapters()
         Dim chapters = {"09", "10", "30", "52", "61", "71", "87"}
@@ -126,6 +127,13 @@ Public Class ViewTests
                    Main.ChapterViewToolStripMenuItem.PerformClick()
                    Assert.Equal(chapters, Titles(Main.TabControl1))
                    EachTabShowsItsRows("ITC HS Code", Function(v, t) v.StartsWith(t))
+               End Sub)
+        Db(Path.Combine(Path.GetTempPath(), "tempEI.accdb"), "delete from [Search]")
+        UI.Run(Sub()
+                   Main.ITCHSCodeViewToolStripMenuItem.PerformClick()
+                   Assert.Equal(0, Main.TabControl1.TabCount)
+                   Main.ChapterViewToolStripMenuItem.PerformClick()
+                   Assert.Equal(0, Main.TabControl1.TabCount)
                End Sub)
     End Sub
 
@@ -178,7 +186,8 @@ Public Class ViewTests
         End Try
     End Sub
 
-    ''' <summary>Job 11: the summary panel lists the results; a click shows only that entry's rows; Button16 shows all again; ToolStripButton1 hides and shows it.</summary>
+    ''' <summary>Job 11: the summary panel lists the results; a click shows only that entry's rows; Button16 shows all again; ToolStripButton1 hides and shows it;
+    ''' a new search clears the entry's label and Button16.</summary>
     <Fact>
     Public Sub SummaryEntryFiltersAndButton16ClearsIt()
         WithSummary(Sub()
@@ -195,6 +204,13 @@ Public Class ViewTests
                         Assert.True(Main.SplitContainer2.Panel1Collapsed)
                         Main.ToolStripButton1.PerformClick()
                         Assert.False(Main.SplitContainer2.Panel1Collapsed)
+                        Main.ListBox6.SetSelected(Main.ListBox6.Items.IndexOf(entry), True)
+                        While Main.bgw_HistoryUpdate.IsBusy
+                            Application.DoEvents()
+                        End While
+                        Search()
+                        Assert.Equal("", Main.Label17.Text)
+                        Assert.False(Main.Button16.Visible)
                     End Sub)
     End Sub
 
