@@ -353,6 +353,7 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub ITCHSCodeViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ITCHSCodeViewToolStripMenuItem.Click
+        tabreset()
         MuoSi = False
         MuoSiCheck = False
         field1 = "ItemNo"
@@ -370,6 +371,7 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub ChapterViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChapterViewToolStripMenuItem.Click
+        tabreset()
         MuoSi = False
         MuoSiCheck = False
         field1 = "ItemNo"

@@ -137,7 +137,8 @@ Public Class ViewTests
                End Sub)
     End Sub
 
-    ''' <summary>Quarterly: a tab per year, four quarter tabs each showing its months; a year keeps the chosen quarter.</summary>
+    ''' <summary>Quarterly: a tab per year, four quarter tabs each showing its months; a year keeps the chosen quarter;
+    ''' "Show Results by ITC HS Code" leaves the view, so the next search shows all rows in one grid.</summary>
     <Fact>
     Public Sub QuarterlyShowsEachQuarterOfEachYear()
         Dim quarters = {"Jan Feb Mar", "Apr May Jun", "Jul Aug Sep", "Oct Nov Dec"}
@@ -160,6 +161,10 @@ Public Class ViewTests
                    Assert.Empty(Grid.Rows)
                    Main.TabControl2.SelectedIndex = 0
                    Assert.Equal(4, Grid.Rows.Count)
+                   Main.ITCHSCodeViewToolStripMenuItem.PerformClick()
+                   Search()
+                   Assert.Equal(38, Grid.Rows.Count)
+                   Assert.False(Main.QuarterlyViewToolStripMenuItem1.Checked)
                End Sub)
     End Sub
 
