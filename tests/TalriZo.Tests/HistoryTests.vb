@@ -1,8 +1,10 @@
 Public Class HistoryTests
-    ''' <summary>Runs a search on the criteria that criteria sets, then waits for bgw_HistoryUpdate to record it.</summary>
+    ''' <summary>Runs a search of December on the criteria that criteria sets, then waits for bgw_HistoryUpdate to record it.</summary>
     Friend Shared Sub Search(criteria As Action)
         UI.Run(Sub()
                    Main.Button6.PerformClick()
+                   Main.smonth.Text = "December"
+                   Main.emonth.Text = "December"
                    criteria()
                    Main.Button1.PerformClick()
                End Sub)

@@ -1,6 +1,6 @@
 ''' <summary>Jobs 16 to 20: saved searches, query presets, search preferences and options.</summary>
 Public Class PresetTests
-    ''' <summary>Searches once the last search's history is written (else the search throws).</summary>
+    ''' <summary>Searches December once the last search's history is written (else the search throws).</summary>
     Private Shared Sub Search(code As String)
         Dim busy = True
         For k = 1 To 50
@@ -10,6 +10,8 @@ Public Class PresetTests
         Next
         UI.Run(Sub()
                    Main.Button6.PerformClick()
+                   Main.smonth.Text = "December"
+                   Main.emonth.Text = "December"
                    Main.TextBox1.Text = code
                    Main.Button1.PerformClick()
                End Sub)

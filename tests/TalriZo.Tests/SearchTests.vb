@@ -1,9 +1,11 @@
 Public Class SearchTests
-    '''<summary>Reset, set the criteria, click Search, wait for the workers.</summary>
+    '''<summary>Reset, December, set the criteria, click Search, wait for the workers.</summary>
     Private Sub Search(criteria As Action)
         Shown.Clear()
         UI.Run(Sub()
                    Main.Button6.PerformClick()
+                   Main.smonth.Text = "December"
+                   Main.emonth.Text = "December"
                    Main.mnuCMEP.PerformClick()
                    criteria()
                    Main.Button1.PerformClick()
