@@ -4,15 +4,11 @@ Public Class ExcelTests
 
     ''' <summary>Searches the two exports of code 61091000 (United States, Japan) with no view checked.</summary>
     Private Sub Search()
-        UI.Run(Sub()
-                   Main.Button6.PerformClick()
-                   Main.smonth.Text = "December"
-                   Main.emonth.Text = "December"
-                   Main.YearWiseViewToolStripMenuItem.PerformClick()
-                   If Main.YearWiseViewToolStripMenuItem.Checked Then Main.YearWiseViewToolStripMenuItem.PerformClick()
-                   Main.TextBox1.Text = "61091000"
-                   Main.Button1.PerformClick()
-               End Sub)
+        HistoryTests.Search(Sub()
+                                Main.YearWiseViewToolStripMenuItem.PerformClick()
+                                If Main.YearWiseViewToolStripMenuItem.Checked Then Main.YearWiseViewToolStripMenuItem.PerformClick()
+                                Main.TextBox1.Text = "61091000"
+                            End Sub)
         Directory.CreateDirectory(Folder)
         File.Delete(Book)
     End Sub

@@ -1,5 +1,6 @@
 Public Class HistoryTests
-    ''' <summary>Runs a search of December on the criteria that criteria sets, then waits for bgw_HistoryUpdate to record it.</summary>
+    ''' <summary>Runs a search of December on the criteria that criteria sets, then waits for bgw_HistoryUpdate to record it
+    ''' (it shares the program's connection and command fields, so nothing may run beside it).</summary>
     Friend Shared Sub Search(criteria As Action)
         UI.Run(Sub()
                    Main.Button6.PerformClick()

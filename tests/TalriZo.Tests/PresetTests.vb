@@ -1,20 +1,8 @@
 ''' <summary>Jobs 16 to 20: saved searches, query presets, search preferences and options.</summary>
 Public Class PresetTests
-    ''' <summary>Searches December once the last search's history is written (else the search throws).</summary>
+    ''' <summary>Searches December for code (HistoryTests.Search).</summary>
     Private Shared Sub Search(code As String)
-        Dim busy = True
-        For k = 1 To 50
-            UI.Run(Sub() busy = Main.bgw_HistoryUpdate.IsBusy)
-            If Not busy Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        UI.Run(Sub()
-                   Main.Button6.PerformClick()
-                   Main.smonth.Text = "December"
-                   Main.emonth.Text = "December"
-                   Main.TextBox1.Text = code
-                   Main.Button1.PerformClick()
-               End Sub)
+        HistoryTests.Search(Sub() Main.TextBox1.Text = code)
     End Sub
 
     ''' <summary>Saves a preset from the main form (Save Query, Yes).</summary>

@@ -50,6 +50,10 @@ Public Class ViewTests
         Main.eyear.Text = "2021"
         Main.emonth.Text = "December"
         Main.Button1.PerformClick()
+        ' As HistoryTests.Search, waits for the history worker.
+        While Main.bgw_HistoryUpdate.IsBusy
+            Application.DoEvents()
+        End While
         Assert.Equal(38, Globals.rowcount)
     End Sub
 
@@ -210,9 +214,6 @@ Public Class ViewTests
                         Main.ToolStripButton1.PerformClick()
                         Assert.False(Main.SplitContainer2.Panel1Collapsed)
                         Main.ListBox6.SetSelected(Main.ListBox6.Items.IndexOf(entry), True)
-                        While Main.bgw_HistoryUpdate.IsBusy
-                            Application.DoEvents()
-                        End While
                         Search()
                         Assert.Equal("", Main.Label17.Text)
                         Assert.False(Main.Button16.Visible)
