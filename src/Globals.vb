@@ -80,7 +80,7 @@ Module Globals
     Public ItemDes As New List(Of String)
     Public tempObrezaCode As New List(Of String)
     Public tempItemDes As New List(Of String)
-    Public query As String = "[Date],[ItemNo] as [ITC HS Code], [ItemDes] as [" + type + "ed Product Description], [Qty] as [Quantity], [Unit], [Value(INR)] as [Value in Indian Rupees], [Value($USD)] as [Value in US Dollar], [Value(€Euro)] as [Value in Euro], [Rate(INR)] as [Rate in Indian Rupees], [Rate($USD)] as [Rate in US Dollar], [Rate(€Euro)] as [Rate in Euro], [FPort] as [Foreign Port], [CountName] as [Foreign Country], [Port] as [Indian Port], [Mode], [Parname], [Shippers Name], [Month], [Year], [Duty] as [Basic Duty], [Total Duty], [Total Value with Duty], [Rate with Duty]"
+    Public query As String = "[Date],[ItemNo] as [ITC HS Code], [ItemDes] as [Exported Product Description], [Qty] as [Quantity], [Unit], [Value(INR)] as [Value in Indian Rupees], [Value($USD)] as [Value in US Dollar], [Value(€Euro)] as [Value in Euro], [Rate(INR)] as [Rate in Indian Rupees], [Rate($USD)] as [Rate in US Dollar], [Rate(€Euro)] as [Rate in Euro], [FPort] as [Foreign Port], [CountName] as [Foreign Country], [Port] as [Indian Port], [Mode], [Parname], [Shippers Name], [Month], [Year], [Duty] as [Basic Duty], [Total Duty], [Total Value with Duty], [Rate with Duty]"
     Public _icount As Integer = 0
     Public accessquery As String = ""
     Public accesspath As String = ""
@@ -128,9 +128,9 @@ Module Globals
 
         prompt1 = mins.ToString + " minutes and " + hrs.ToString + " seconds."
 
-        ' Above 60 minutes the whole hours are split off, so 3700 seconds give "1 hours, 1 minutes
+        ' From 60 minutes the whole hours are split off, so 3700 seconds give "1 hours, 1 minutes
         ' and 40 seconds."
-        If mins > 60 Then
+        If mins >= 60 Then
             prompt1 = (mins \ 60).ToString + " hours, " + (mins Mod 60).ToString + " minutes and " + hrs.ToString + " seconds."
         End If
         Return prompt1
@@ -181,13 +181,14 @@ Module Globals
         connObreza = New OleDb.OleDbConnection(obrezaConstring)
         Try
             ' With no WHERE clause, every row in AppSettings gets the same Rows value.
-            command1.CommandText = "Update [AppSettings] set [Rows] = " & Val
+            command1 = New OleDbCommand("Update [AppSettings] set [Rows] = " & Val, connObreza)
             connObreza.Open()
             command1.ExecuteNonQuery()
             connObreza.Close()
 
         Catch ex As Exception
-
+            connObreza.Close()
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -221,9 +222,9 @@ Module Globals
         If lstcount > 0 Then
             GetRegion = "("
             For i As Integer = 0 To lstcount - 1
-                ' Each term uses lstcount itself, so 2 yields "(ERegion = '2' OR ERegion = '2')".
+                ' Each term uses the loop index, so 2 yields "(ERegion = '0' OR ERegion = '1')".
                 ' Zero or less returns "".
-                GetRegion = GetRegion & "ERegion = '" & lstcount & "' OR "
+                GetRegion = GetRegion & "ERegion = '" & i & "' OR "
             Next
             ' This drops the trailing " OR " (4 characters).
             GetRegion = GetRegion.Substring(0, GetRegion.Length - 4) & ")"
@@ -254,7 +255,7 @@ Last:
     End Sub
 
     Public Sub CompactandRepair(ByVal Path As String, ByVal filename As String)
-        Dim args As String = Path & "\" & filename & " /compact"
+        Dim args As String = "/c """ & Path & "\" & filename & """ /compact"
         Dim psi As New ProcessStartInfo("cmd.exe", args)
         Dim process0 As New Process
         process0.StartInfo = psi
@@ -317,8 +318,8 @@ Last:
             ' Indices stay aligned only while Delete marks rows instead of removing them. That
             ' holds for Unchanged rows, such as those after Fill, and stops at AcceptChanges.
             For x1 = 0 To dtMain_TEMP.Rows.Count - 1
-                ' A DBNull description cannot convert to String and throws here.
-                principle_string = dtMain_TEMP(x1)(field)
+                ' A DBNull description reads as "", which holds none of the words.
+                principle_string = dtMain_TEMP(x1)(field).ToString
                 ProductList.Clear()
                 For y1 = 0 To _Filter.Count() - 1
                     If Not principle_string.ToLower().Contains(_Filter(y1).ToLower()) Then
@@ -359,7 +360,7 @@ Last:
             Dim principle_string As String = ""
 
             For x1 = 0 To dtMain_TEMP.Rows.Count - 1
-                principle_string = dtMain_TEMP(x1)(field)
+                principle_string = dtMain_TEMP(x1)(field).ToString
                 ProductList.Clear()
                 For y1 = 0 To _Filter.Count() - 1
                     If principle_string.ToLower().Contains(_Filter(y1).ToLower()) Then

@@ -11,6 +11,7 @@ Public Class ObrezaRecordset
     Dim dset As DataSet
     Dim dtable As DataTable
     Dim fdTable As DataTable
+    Dim fdRows() As DataRow
     Dim Filtered As Boolean
     Dim drow As DataRow
     ''' <summary>
@@ -87,7 +88,7 @@ Public Class ObrezaRecordset
         End Try
     End Sub
     Public Sub Dispose()
-        Finalize()
+        CloseRecordSet()
     End Sub
 
     ''' <summary>
@@ -155,12 +156,12 @@ Public Class ObrezaRecordset
         End Try
     End Function
     ''' <summary>
-    ''' Any exception ends the sequence silently, so the later objects are not disposed. For
-    ''' example, a Nothing dtable leaves the connection open.
+    ''' Any exception ends the sequence silently, so the later objects are not disposed. A
+    ''' Nothing dtable (no table loaded) is skipped.
     ''' </summary>
     Public Sub CloseRecordSet()
         Try
-            dtable.Dispose()
+            If dtable IsNot Nothing Then dtable.Dispose()
             dset.Dispose()
             dadapter.Dispose()
             conn.Dispose()
@@ -197,7 +198,7 @@ Public Class ObrezaRecordset
         End Try
     End Sub
     ''' <summary>
-    ''' Failures only go to the debug output, and the caller gets no result.
+    ''' Failures are shown in a message box, and the caller gets no result.
     ''' </summary>
     Public Sub Update()
         Try
@@ -215,7 +216,7 @@ Public Class ObrezaRecordset
             dadapter.InsertCommand = cmdbld.GetInsertCommand()
             dadapter.Update(dset)
         Catch ex As Exception
-            Debug.Print(ex.Message)
+            MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical, "ADO.NET RecordSet Library Error")
         End Try
     End Sub
     Public Sub FindFirst(ByVal columnName As String, ByVal criteria As Object)
@@ -225,7 +226,7 @@ Public Class ObrezaRecordset
             ' A criteria of Nothing matches DBNull fields. Otherwise DBNull fields are skipped and
             ' the others are compared with a late-bound =.
             While (Not found) And (index < dset.Tables(0).Rows.Count)
-                If criteria = Nothing Then
+                If criteria Is Nothing Then
                     If IsDBNull(dset.Tables(0).Rows(index).Item(columnName)) Then
                         found = True
                     Else
@@ -269,7 +270,7 @@ Public Class ObrezaRecordset
             found = False
             index = dset.Tables(0).Rows.Count - 1
             While (Not found) And (index > -1)
-                If criteria = Nothing Then
+                If criteria Is Nothing Then
                     If IsDBNull(dset.Tables(0).Rows(index).Item(columnName)) Then
                         found = True
                     Else
@@ -313,7 +314,7 @@ Public Class ObrezaRecordset
             index -= 1
             found = False
             While (Not found) And (index > -1)
-                If criteria = Nothing Then
+                If criteria Is Nothing Then
                     If IsDBNull(dset.Tables(0).Rows(index).Item(columnName)) Then
                         found = True
                     Else
@@ -341,7 +342,7 @@ Public Class ObrezaRecordset
             index += 1
             found = False
             While (Not found) And (index < dset.Tables(0).Rows.Count)
-                If criteria = Nothing Then
+                If criteria Is Nothing Then
                     If IsDBNull(dset.Tables(0).Rows(index).Item(columnName)) Then
                         found = True
                     Else
@@ -376,6 +377,7 @@ Public Class ObrezaRecordset
             ' Removing the old table first keeps Tables.Add from throwing on the duplicate name.
             If dset.Tables.Contains("Table") Then dset.Tables.Remove("Table")
             dtable = dset.Tables.Add("Table")
+            Filtered = False
             dadapter.Fill(dset, "Table")
             operation_finished = True
             If dset.Tables(0).Rows.Count = 0 Then
@@ -411,6 +413,7 @@ Public Class ObrezaRecordset
             ' CurrentRows leaves out rows marked deleted.
             dv.RowStateFilter = DataViewRowState.CurrentRows
             dv.RowFilter = fltStr
+            fdRows = (From v As DataRowView In dv Select v.Row).ToArray()
             dtable = Nothing
             dtable = dv.ToTable
             dv = Nothing
@@ -427,6 +430,7 @@ Public Class ObrezaRecordset
             dadapter.MissingMappingAction = MissingMappingAction.Passthrough
             If dset.Tables.Contains("Table") Then dset.Tables.Remove("Table")
             dtable = dset.Tables.Add("Table")
+            Filtered = False
             dadapter.Fill(dset, "Table")
             operation_finished = True
             If dset.Tables(0).Rows.Count = 0 Then
@@ -498,11 +502,13 @@ Public Class ObrezaRecordset
         Set(ByVal value As Object)
             Try
                 ' While an AddNew is pending, writes go to the new row and never to the row at
-                ' index.
+                ' index. Under a filter the row at index is written in the copy and in the full
+                ' table that Update saves.
                 If newRow Then
                     drow.Item(columnName) = value
                 Else
-                    dset.Tables(0).Rows(index).Item(columnName) = value
+                    If Filtered Then fdRows(index).Item(columnName) = value
+                    dtable.Rows(index).Item(columnName) = value
                 End If
             Catch ex As Exception
                 MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical, "ADO.NET RecordSet Library Error")
@@ -522,7 +528,8 @@ Public Class ObrezaRecordset
                 If newRow Then
                     drow.Item(columnIndex) = value
                 Else
-                    dset.Tables(0).Rows(index).Item(columnIndex) = value
+                    If Filtered Then fdRows(index).Item(columnIndex) = value
+                    dtable.Rows(index).Item(columnIndex) = value
                 End If
             Catch ex As Exception
                 MsgBox("Error: " & ex.Message, MsgBoxStyle.Critical, "ADO.NET RecordSet Library Error")

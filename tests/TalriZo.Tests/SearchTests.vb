@@ -275,6 +275,13 @@ Public Class SearchTests
                        Assert.Equal(3, rows().Length)
                    End Sub)
         Next
+        ' A row with no description holds none of the words.
+        UI.Answer("OK=knitted")
+        UI.Run(Sub()
+                   Grid.Rows(0)("Exported Product Description") = DBNull.Value
+                   Main.DoesNotContainToolStripMenuItem.PerformClick()
+                   Assert.Equal(3, Grid.Rows.Count)
+               End Sub)
     End Sub
 
     '''<summary>Job 9: Reset clears the criteria, the value filter and the results.</summary>
