@@ -64,7 +64,7 @@ Partial Public Class Obreza
             If smonth.Text = emonth.Text Then
                 _selectedparameters = _selectedparameters & "," & smonth.Text & "," & syear.Text & " to " & emonth.Text & "," & eyear.Text
             Else
-                _selectedparameters = _selectedparameters & "," & smonth.Text & " to " & emonth.Text & "," & eyear.Text
+                _selectedparameters = _selectedparameters & "," & smonth.Text & "," & syear.Text & " to " & emonth.Text & "," & eyear.Text
             End If
         End If
         ' Appended after whichever branch above ran, so the returned text always ends with the
@@ -128,8 +128,8 @@ Partial Public Class Obreza
 
     Private Sub ViewDataToolStripMenuItem1_Click(sender As Object, e As EventArgs) Handles ViewDataToolStripMenuItem1.Click
 
-        ' With no node selected, SelectedNode is Nothing. The exception ends up in the empty Catch
-        ' and nothing is shown.
+        ' With no node selected, SelectedNode is Nothing. The exception's message is shown and
+        ' nothing is loaded.
         Try
             If TreeView3.SelectedNode.IsSelected Then
                 ' A node's Name holds the History ID, which is also the snapshot's file name.
@@ -160,7 +160,7 @@ Partial Public Class Obreza
                 End If
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -198,7 +198,8 @@ Partial Public Class Obreza
                 File.Delete(Application.StartupPath & "\History\" & id & ".history")
             End If
         Catch ex As Exception
-
+            If connIMS IsNot Nothing Then connIMS.Close()
+            MessageBox.Show(ex.Message)
         Finally
             ' The history list is reloaded whether or not the delete succeeded.
             ToolStripButton14_Click(sender, e)
@@ -287,7 +288,7 @@ Partial Public Class Obreza
             connObreza.Close()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
             If connObreza.State.ToString = "Open" Then
                 connObreza.Close()
@@ -337,27 +338,27 @@ Partial Public Class Obreza
         ' "MonthFrom-YearFrom to MonthTo-YearTo". The node's Name holds the bookmark ID.
         For Each r As DataRow In dt.Rows
             str = ""
-            If IsDBNull(r.Item("type")) Or r.Item("type") = "" Then
+            If IsDBNull(r.Item("type")) OrElse r.Item("type") = "" Then
             Else
                 str = str & r.Item("type") & ","
             End If
-            If IsDBNull(r.Item("ITCCode")) Or r.Item("ITCCode") = "" Then
+            If IsDBNull(r.Item("ITCCode")) OrElse r.Item("ITCCode") = "" Then
             Else
                 str = str & r.Item("ITCCode") & ","
             End If
-            If IsDBNull(r.Item("ItemDescription")) Or r.Item("ItemDescription") = "" Then
+            If IsDBNull(r.Item("ItemDescription")) OrElse r.Item("ItemDescription") = "" Then
             Else
                 str = str & r.Item("ItemDescription") & ","
             End If
-            If IsDBNull(r.Item("Mode")) Or r.Item("Mode") = "" Then
+            If IsDBNull(r.Item("Mode")) OrElse r.Item("Mode") = "" Then
             Else
                 str = str & r.Item("Mode") & ","
             End If
-            If IsDBNull(r.Item("Country")) Or r.Item("Country") = "" Then
+            If IsDBNull(r.Item("Country")) OrElse r.Item("Country") = "" Then
             Else
                 str = str & r.Item("Country") & ","
             End If
-            If IsDBNull(r.Item("Port")) Or r.Item("Port") = "" Then
+            If IsDBNull(r.Item("Port")) OrElse r.Item("Port") = "" Then
             Else
                 str = str & r.Item("Port") & ","
             End If

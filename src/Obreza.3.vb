@@ -36,6 +36,11 @@ Partial Public Class Obreza
 
         Else
 
+            ' The last search's history may still be written through the shared connIMS, command1
+            ' and adapter: wait for it before this search uses them.
+            Do While bgw_HistoryUpdate.IsBusy
+                Application.DoEvents()
+            Loop
             Label3.Text = ""
 
             ' New tables on every search, so rows and columns from the previous run are not
@@ -541,14 +546,14 @@ Partial Public Class Obreza
                             connData.Open()
 
                             ' rowcount adds up the rows copied from every month. A month whose
-                            ' command fails adds nothing and the loop continues.
+                            ' command fails adds nothing, its error is shown and the loop continues.
                             rowcount = rowcount + command1.ExecuteNonQuery()
 
 
                             connData.Close()
 
                         Catch ex As Exception
-
+                            MessageBox.Show(databasename & " : " & ex.Message, "Query Synopsis", MessageBoxButtons.OK)
                         Finally
                             connData.Dispose()
                             command1.Dispose()
@@ -783,6 +788,8 @@ Partial Public Class Obreza
             Else
 
                 MessageBox.Show("Some/All Data Missing in Obreza Database", "Database Not Found", MessageBoxButtons.OK)
+                ToolStripStatusLabel1.Text = "Ready"
+                Me.Cursor = System.Windows.Forms.Cursors.Arrow
 
             End If
 

@@ -130,12 +130,13 @@ Partial Public Class Obreza
             sParam = sParam.Trim()
 
             Dim cmd As New OleDbCommand
-            ' OLE DB binds the ? placeholders by position, not by name, so the AddWithValue calls
-            ' must stay in the same order as SearchID and SearchParameters. Date and time go in as
-            ' Access #...# literals instead.
-            cmd.CommandText = "Insert into [SavedSearch](SearchID, SearchParameters, SearchDate, SearchTime) Values(?,?,#" + DateTime.Now.ToShortDateString() + "#,#" + DateTime.Now.ToLocalTime() + "#)"
+            ' OLE DB binds the ? placeholders by position, not by name, so the parameters must
+            ' stay in the same order as SearchID, SearchParameters, SearchDate and SearchTime.
+            cmd.CommandText = "Insert into [SavedSearch](SearchID, SearchParameters, SearchDate, SearchTime) Values(?,?,?,?)"
             cmd.Parameters.AddWithValue("@SearchID", SearchName)
             cmd.Parameters.AddWithValue("@SearchParameters", sParam)
+            cmd.Parameters.Add("@SearchDate", OleDbType.Date).Value = DateTime.Now.Date
+            cmd.Parameters.Add("@SearchTime", OleDbType.Date).Value = DateTime.Now
             cmd.Connection = conn
             ' Opening a connection that is already open throws, so it is closed first.
             If conn.State.ToString() = "Open" Then
@@ -145,6 +146,10 @@ Partial Public Class Obreza
             cmd.ExecuteNonQuery()
             conn.Close()
         Catch ex As Exception
+            conn.Close()
+            MessageBox.Show(ex.Message)
+            Me.Cursor = Cursors.Default
+            Exit Sub
         End Try
 
         Try
@@ -215,7 +220,7 @@ Partial Public Class Obreza
             Try
                 connObreza = New OleDbConnection(IMSConstring)
                 ' The values bind by position, so they must follow the column order in the Insert.
-                Dim cmd As OleDbCommand = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,#" + Date.Now + "#)", connObreza)
+                Dim cmd As OleDbCommand = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,?)", connObreza)
                 ' Unset module values are stored as empty strings rather than nulls.
                 cmd.Parameters.AddWithValue("@Type", If(type, ""))
                 cmd.Parameters.AddWithValue("@ITCCode", strc1)
@@ -224,6 +229,7 @@ Partial Public Class Obreza
                 cmd.Parameters.AddWithValue("@Currency", curr)
                 cmd.Parameters.AddWithValue("@Country", If(_country, ""))
                 cmd.Parameters.AddWithValue("@Port", If(_port, ""))
+                cmd.Parameters.Add("@DateModified", OleDbType.Date).Value = Date.Now
 
                 If connObreza.State.ToString() = "Open" Then
                     connObreza.Close()
@@ -232,7 +238,7 @@ Partial Public Class Obreza
                 cmd.ExecuteNonQuery()
                 connObreza.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             Finally
                 If connObreza.State.ToString() = "Open" Then
                     connObreza.Close()
@@ -456,7 +462,7 @@ Partial Public Class Obreza
             ' str12 empty.
             str12 = "Select " + query + " from [Search] where ([Month] like 'Jan%' or [Month] like 'Feb%' or [Month] like 'Mar%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
         ElseIf ticker = 2 Then
-            str12 = "Select " + query + " from [Search] where ([Month] like 'Apr%' or [Month] like 'June%' or [Month] like 'May%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
+            str12 = "Select " + query + " from [Search] where ([Month] like 'Apr%' or [Month] like 'Jun%' or [Month] like 'May%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
         ElseIf ticker = 3 Then
             str12 = "Select " + query + " from [Search] where ([Month] like 'Jul%' or [Month] like 'Aug%' or [Month] like 'Sep%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
         ElseIf ticker = 4 Then

@@ -44,6 +44,7 @@ Partial Public Class Obreza
                 CheckList()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -81,7 +82,7 @@ Partial Public Class Obreza
         ' Right Align - User Name
         e.Graphics.DrawString(sUserName, DataGridView1.Font, Brushes.Black, _
           e.MarginBounds.Left + (e.MarginBounds.Width - e.Graphics.MeasureString _
-          (sPageNo, DataGridView1.Font, e.MarginBounds.Width).Width), e.MarginBounds.Top + _
+          (sUserName, DataGridView1.Font, e.MarginBounds.Width).Width), e.MarginBounds.Top + _
                e.MarginBounds.Height + 7)
 
         ' Left Align - Date/Time
@@ -122,6 +123,7 @@ Partial Public Class Obreza
             target.Width = logo.Width
             target.Height = logo.Height
             e.Graphics.DrawImage(logo, target)
+            logo.Dispose()
             s = DateTime.Now.ToLongDateString & vbTab & vbTab
 
             e.Graphics.DrawString(s, h2Font, Brushes.Black, 110, 80)
@@ -134,6 +136,9 @@ Partial Public Class Obreza
             PrintPreviewDialog1.Document = PrintDocument1
             yPos = 100
         End If
+        h1Font.Dispose()
+        h2Font.Dispose()
+        h3Font.Dispose()
 
 
         ' mrow is a form field, so the row position carries over between PrintPage calls for the
@@ -228,8 +233,9 @@ Partial Public Class Obreza
         Dim dt2 As Date = System.DateTime.Now
 
         ' The update has no WHERE clause, so it writes every row in [counter].
-        command1.CommandText = "update [counter] set [AppCT] = #" & CStr(DateTime.Now) & "#," & _
+        command1.CommandText = "update [counter] set [AppCT] = ?," & _
         "[AppDuration] = '" & Convert.ToString(DateDiff(DateInterval.Second, dt1, dt2)) & "'"
+        command1.Parameters.Add("?", OleDbType.Date).Value = DateTime.Now
 
         command1.Connection = connObreza
 
@@ -372,7 +378,9 @@ Partial Public Class Obreza
                 Dim tt As String = listing(i)(0).ToString.ToLower
                 Dim temp1t As String = ""
                 ' Tab titles are title-cased from the distinct values, for example "NEW YORK"
-                ' becomes "New york". The queries then match on these titles.
+                ' becomes "New york". The queries then match on these titles. An empty or null
+                ' value gets no tab.
+                If tt = "" Then Continue For
                 temp1t = tt.Substring(0, 1).ToUpper & tt.Substring(1)
                 bldListing.Add(temp1t)
                 temp1t = Nothing
@@ -421,6 +429,7 @@ Partial Public Class Obreza
             For i As Integer = 0 To listing.Rows.Count - 1
                 Dim tt As String = listing(i)(0).ToString.ToLower
                 Dim temp1t As String = ""
+                If tt = "" Then Continue For
                 temp1t = tt.Substring(0, 1).ToUpper & tt.Substring(1)
                 bldListing.Add(temp1t)
                 temp1t = Nothing
@@ -446,6 +455,7 @@ Partial Public Class Obreza
             For i As Integer = 0 To listing.Rows.Count - 1
                 Dim tt As String = listing(i)(0).ToString.ToLower
                 Dim temp1t As String = ""
+                If tt = "" Then Continue For
                 temp1t = tt.Substring(0, 1).ToUpper & tt.Substring(1)
                 bldListing.Add(temp1t)
                 temp1t = Nothing

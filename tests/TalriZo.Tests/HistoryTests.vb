@@ -53,6 +53,28 @@ Public Class HistoryTests
                End Sub)
     End Sub
 
+    ''' <summary>Job 21: a search started while the last one's history is still being written (held up here by a
+    ''' write lock on imsDB.accdb for two seconds) waits for it; both are kept.</summary>
+    <Fact>
+    Public Sub SearchWhileHistoryIsWrittenKeepsBothHistories()
+        Dim before = LastId("History")
+        Dim cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "imsDB.accdb"))
+        cn.Open()
+        Using cmd As New Mono.Data.Sqlite.SqliteCommand("BEGIN IMMEDIATE", cn)
+            cmd.ExecuteNonQuery()
+        End Using
+        Threading.Tasks.Task.Delay(2000).ContinueWith(Sub(t) cn.Close())
+        Search(Sub()
+                   Main.TextBox1.Text = "10063020"
+                   Main.Button1.PerformClick()
+                   Main.TextBox1.Text = "61091000"
+               End Sub)
+        Dim rows = NewHistory(before)
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Contains("Chapter - 10063020", CStr(rows.Rows(0)("SearchParameters")))
+        Assert.Contains("Chapter - 61091000", CStr(rows.Rows(1)("SearchParameters")))
+    End Sub
+
     ''' <summary>Job 21: delete the selected entry, then all (after Yes), rows and files; the list follows; Close hides it.</summary>
     <Fact>
     Public Sub DeleteSelectedAndAllHistoryRemoveRowsAndFiles()
@@ -122,6 +144,33 @@ Public Class HistoryTests
                    Assert.True(Main.SplitContainer3.Panel1Collapsed)
                End Sub)
         Assert.Equal(0, Db("imsDB.accdb", "select * from [BookMark]").Rows.Count)
+    End Sub
+
+    ''' <summary>Job 22: a bookmark row with a null column is listed without it; a bookmark the database refuses says why.</summary>
+    <Fact>
+    Public Sub BookmarkWithNullColumnListedAndRefusedOneSaysSo()
+        UI.Run(Sub()
+                   Main.Button6.PerformClick()
+                   Main.smonth.Text = "December"
+                   Main.emonth.Text = "December"
+                   Main.TextBox1.Text = "10063020"
+                   Main.ToolStripButton12.PerformClick()
+               End Sub)
+        Dim id = LastId("BookMark")
+        Db("imsDB.accdb", "update [BookMark] set [Mode] = NULL where [ID] = " & id)
+        Db("imsDB.accdb", "create trigger refuse before insert on [BookMark] begin select raise(abort, 'write refused'); end")
+        Shown.Clear()
+        Try
+            UI.Run(Sub()
+                       Main.ToolStripButton19.PerformClick()
+                       Assert.Equal("Export,10063020,December-2021 to December-2021", Main.TreeView2.Nodes(id.ToString).Text)
+                       Main.ToolStripButton12.PerformClick()
+                   End Sub)
+        Finally
+            Db("imsDB.accdb", "drop trigger refuse")
+        End Try
+        Assert.Contains(Shown, Function(s) s.Contains("write refused"))
+        Assert.Equal(id, LastId("BookMark"))
     End Sub
 
     ''' <summary>A bookmark needs a code, words, a country or a port: with none it says so and saves nothing.</summary>

@@ -148,6 +148,28 @@ Public Class PresetTests
         Assert.Equal(row("ID"), Newest("SavedQuery")("ID"))
     End Sub
 
+    ''' <summary>Jobs 16 and 18: when imsDB.accdb refuses the row, Save Search and Save Query say why, and Save Search
+    ''' neither copies the rows nor says they are saved.</summary>
+    <Fact>
+    Public Sub SaveSearchAndQueryTheDatabaseRefusesSaySo()
+        Search("10063020")
+        Dim searchId = Newest("SavedSearch")("ID"), queryId = Newest("SavedQuery")("ID")
+        Db("imsDB.accdb", "create trigger refuse1 before insert on [SavedSearch] begin select raise(abort, 'write refused'); end")
+        Db("imsDB.accdb", "create trigger refuse2 before insert on [SavedQuery] begin select raise(abort, 'write refused'); end")
+        Shown.Clear()
+        Try
+            UI.Answer("Yes")
+            Click(Function() Main.ToolStripButton6)
+            SavePreset("8471")
+        Finally
+            Db("imsDB.accdb", "drop trigger refuse1; drop trigger refuse2")
+        End Try
+        Assert.Equal(2, Shown.Where(Function(s) s.Contains("write refused")).Count)
+        Assert.DoesNotContain(Shown, Function(s) s.Contains("has been saved"))
+        Assert.Equal(searchId, Newest("SavedSearch")("ID"))
+        Assert.Equal(queryId, Newest("SavedQuery")("ID"))
+    End Sub
+
     ''' <summary>Job 19: a preset saved in the preferences form is listed, clicked (fills the form), updated, deleted.</summary>
     <Fact>
     Public Sub PreferencesSaveUpdateAndDeletePresets()

@@ -197,6 +197,22 @@ Public Class SearchTests
         UI.Run(Sub() Assert.True(Main.SplitContainer1.Panel2Collapsed))
     End Sub
 
+    '''<summary>Job 2: a month whose rows cannot be copied (its file lacks the month's table) says why; the others show.</summary>
+    <Fact>
+    Public Sub MonthThatCannotBeCopiedSaysWhy()
+        Dim nov = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "App_Data", "Data", "ENovember2021.accdb")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "App_Data", "Data", "EDecember2021.accdb"), nov, True)
+        Try
+            Expect(Sub()
+                       Main.smonth.Text = "November"
+                       Main.TextBox1.Text = "1006"
+                   End Sub, "Basmati rice, parboiled", "Basmati rice, long grain")
+        Finally
+            File.Delete(nov)
+        End Try
+        Assert.Contains(Shown, Function(s) s.Contains("ENovember2021.accdb : ") AndAlso s.Contains("ExportNovember2021"))
+    End Sub
+
     '''<summary>Job 3: first, previous, next and last window; 1000 rows a window, 10000 above 10000 rows; totals of all.</summary>
     <Fact>
     Public Sub PagingWalksTheWindows()

@@ -117,6 +117,21 @@ Public Class ViewTests
                End Sub)
     End Sub
 
+    ''' <summary>A row with no port gets no tab; the port view tabs the other ports.</summary>
+    <Fact>
+    Public Sub PortViewLeavesOutRowWithoutPort()
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "App_Data", "Data", "ENovember2021.accdb")),
+              cmd As New Mono.Data.Sqlite.SqliteCommand("UPDATE [ExportNovember2021] SET [Port] = NULL WHERE rowid = 1", cn)
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+        UI.Run(Sub()
+                   Pick(Main.PortWiseViewToolStripMenuItem1)
+                   Search()
+                   Assert.Equal({"Mundra sea", "Nhava sheva sea", "Mumbai air", "Chennai sea", "Icd tughlakabad", "Delhi air"}.OrderBy(Function(t) t), Titles(Main.TabControl1).OrderBy(Function(t) t))
+               End Sub)
+    End Sub
+
     ''' <summary>Chapter (next search) and the chapter item (at once) give one tab per two-digit chapter; with no
     ''' rows the two "Show Results by" items show no tab.</summary>
     <Fact>
