@@ -73,12 +73,13 @@ Partial Public Class Obreza
         countryList = (From row In dt Select row.Field(Of String)(_field)).ToList
         ListRemoveDups(countryList, False)
         searchData = New OleDb.OleDbConnection(searchConstring)
+        Dim failed As Boolean = False
         For count = 0 To countryList.Count - 1
             dt = New DataTable
             searchData = New OleDb.OleDbConnection(searchConstring)
-            ' This is a prefix match: for country "IN" the pattern is "IN%".
+            ' The whole value is matched, so country "IN" does not take the items of "INDIA".
             adapter = New OleDb.OleDbDataAdapter("select distinct [" & _field2 & "] from [Search] where [" & _field & "] like ?", searchData)
-            adapter.SelectCommand.Parameters.AddWithValue("?", countryList(count).ToString() & "%")
+            adapter.SelectCommand.Parameters.AddWithValue("?", countryList(count).ToString())
             adapter.Fill(dt)
             ItemList.Clear()
             ItemList = (From row In dt Select row.Field(Of String)(_field2)).ToList
@@ -89,17 +90,18 @@ Partial Public Class Obreza
                     ' Jet/ACE SELECT INTO an Excel 12.0 XML target creates one sheet per country
                     ' and item pair, named "country-item " with a trailing space inside the
                     ' brackets. The two ? placeholders are positional, so the AddWithValue calls
-                    ' must stay in this order. Here both values are matched anywhere in the field
-                    ' ("%x%"), while the lists above were built by prefix match.
+                    ' must stay in this order. Both values are matched whole, as in the lists above.
                     command1 = New OleDb.OleDbCommand("SELECT " & query & " INTO [Excel 12.0 XML;DATABASE=" & DefaultExcelPath & ";HDR=Yes;].[" & countryList(count).ToString() & "-" & ItemList(index).ToString() & " ] from [Search] where " & _field & " like ? and " & _field2 & " like ?", searchData)
-                    command1.Parameters.AddWithValue("?", "%" & countryList(count) & "%")
-                    command1.Parameters.AddWithValue("?", "%" & ItemList(index) & "%")
+                    command1.Parameters.AddWithValue("?", countryList(count))
+                    command1.Parameters.AddWithValue("?", ItemList(index))
                     searchData.Open()
                     command1.ExecuteNonQuery()
                     searchData.Close()
                 Catch ex As Exception
-                    ' A failed export closes the connection and moves on to the next pair. The
-                    ' error is not reported.
+                    ' A failed export shows its error, closes the connection and moves on to the
+                    ' next pair.
+                    MessageBox.Show(ex.Message)
+                    failed = True
                     If searchData.State.ToString() = "Open" Then
                         searchData.Close()
                     End If
@@ -118,8 +120,8 @@ Partial Public Class Obreza
         Next
         ' This runs once, after every pair has been tried, including the ones that failed.
         DeleteExcelSheet(DefaultExcelPath)
-        ' When _val is 1 the success dialog is not shown.
-        If _val <> 1 Then
+        ' When _val is 1 or a pair failed the success dialog is not shown.
+        If _val <> 1 And Not failed Then
             Dim savedlg As New Dialog1
             savedlg.LinkLabel1.Visible = True
             savedlg._message = "File Has Been Saved Successfully" + System.Environment.NewLine + System.Environment.NewLine + "To View Default Excel Folder " + System.Environment.NewLine + " Click on Views Menu, then Excel Data" + System.Environment.NewLine + System.Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + System.Environment.NewLine + "You Will Find The Excel File There"

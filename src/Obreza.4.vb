@@ -322,6 +322,7 @@ Partial Public Class Obreza
         searchData = New OleDbConnection(searchConstring)
 
         Dim i As Integer
+        Dim failed As Boolean = False
         For i = 0 To distinct_teams.Count - 1
 
             ' Each value gets a new connection, so a failed value does not stop the rest.
@@ -331,16 +332,17 @@ Partial Public Class Obreza
                 ' SELECT INTO with an "Excel 12.0 XML" target makes the provider create a sheet
                 ' named after the value. The column list comes from query.
                 command1 = New OleDbCommand("SELECT " + query + " INTO [Excel 12.0 XML;DATABASE=" + DefaultExcelPath + ";HDR=Yes;].[" + distinct_teams(i).ToString + "] from [Search] where [" + Replace(field, "]", "]]") + "] like ?", searchData)
-                ' The match is "contains", not equality. A value that is part of another value
-                ' also pulls that value's rows, so a row can appear on more than one sheet.
-                command1.Parameters.AddWithValue("?", "%" + distinct_teams(i) + "%")
+                ' The match is the whole value, so each sheet holds that value's rows only.
+                command1.Parameters.AddWithValue("?", distinct_teams(i))
 
                 searchData.Open()
                 command1.ExecuteNonQuery()
                 searchData.Close()
             Catch ex As Exception
-                ' On failure the connection is closed and disposed, and the loop goes on with the
-                ' next value.
+                ' On failure the error is shown, the connection is closed and disposed, and the
+                ' loop goes on with the next value.
+                MessageBox.Show(ex.Message)
+                failed = True
                 If searchData.State.ToString() = "Open" Then
                     searchData.Close()
                 End If
@@ -350,9 +352,9 @@ Partial Public Class Obreza
             End Try
 
         Next
-        ' Runs only after every value has been written.
+        ' Runs after every value has been tried; success is shown only if none failed.
         DeleteExcelSheet(DefaultExcelPath)
-        If (_val <> 1) Then
+        If (_val <> 1) And Not failed Then
             Dim savedDialog As Dialog1 = New Dialog1()
             savedDialog.LinkLabel1.Visible = True
             savedDialog._message = "File Has Been Saved Successfully" + System.Environment.NewLine + System.Environment.NewLine + "To View Default Excel Folder " + System.Environment.NewLine + " Click on Views Menu, then Excel Data" + System.Environment.NewLine + System.Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + System.Environment.NewLine + "You Will Find The Excel File There"

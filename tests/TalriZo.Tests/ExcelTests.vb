@@ -87,6 +87,41 @@ Public Class ExcelTests
         Assert.Equal(Book, CStr(rows(rows.Count - 1)("Path")).Replace("\", "/"))
     End Sub
 
+    ''' <summary>Country and country-vs-port export-all: a sheet holds its own value's rows only (Sudan, not South
+    ''' Sudan); a sheet that cannot be written (a name over 31 characters) shows its error, and no success.</summary>
+    <Fact>
+    Public Sub ExportAllSheetsHoldTheirValueOnlyAndShowFailures()
+        Search()
+        Dim tempEI = Path.Combine(Path.GetTempPath(), "tempEI.accdb")
+        Db(tempEI, "update [Search] set [CountName] = 'South Sudan', [Port] = 'Nhava Sheva Sea' where [CountName] = 'Japan'")
+        Db(tempEI, "update [Search] set [CountName] = 'Sudan' where [CountName] = 'United States'")
+        Dim export = Sub(view As Func(Of ToolStripMenuItem), expected As String())
+                         Shown.Clear()
+                         UI.Answer("No", "Yes")
+                         Try
+                             UI.Run(Sub()
+                                        Globals._val = 0
+                                        view().PerformClick()
+                                        Main.Button2.PerformClick()
+                                        view().PerformClick()
+                                    End Sub)
+                         Finally
+                             Globals._val = 1
+                         End Try
+                         Assert.Equal(expected.OrderBy(Function(x) x), Sheets().OrderBy(Function(x) x))
+                     End Sub
+        export(Function() Main.CountryWiseViewToolStripMenuItem1, {"Sudan=Sudan", "South Sudan=South Sudan"})
+        export(Function() Main.CountryVsPortToolStripMenuItem, {"Sudan-Nhava Sheva Sea =Sudan", "South Sudan-Nhava Sheva Sea =South Sudan"})
+        Assert.Contains(Shown, Function(s) s.Contains("File Has Been Saved Successfully"))
+        Db(tempEI, "update [Search] set [CountName] = 'Saint Vincent and the Grenadines' where [CountName] = 'Sudan'")
+        For Each v In {({"South Sudan=South Sudan"}, CType(Function() Main.CountryWiseViewToolStripMenuItem1, Func(Of ToolStripMenuItem))),
+                       ({"South Sudan-Nhava Sheva Sea =South Sudan"}, Function() Main.CountryVsPortToolStripMenuItem)}
+            export(v.Item2, v.Item1)
+            Assert.Contains(Shown, Function(s) s.Contains("31 characters"))
+            Assert.DoesNotContain(Shown, Function(s) s.Contains("File Has Been Saved Successfully"))
+        Next
+    End Sub
+
     ''' <summary>The menu's export-all splits the month view by month name alone, and shows the saved
     ''' message when msgState is not 1.</summary>
     <Fact>
