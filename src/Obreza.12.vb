@@ -116,8 +116,8 @@ Partial Public Class Obreza
 
         Label17.Text = "Showing Data for : ITC HS Code - " + selectedList
 
-        ' As a prefix, a short code matches every longer code that begins with it.
-        main_query_string = "Select " + query + " from [Search] where [ItemNo] like '" + selectedList.Replace("'", "''") + "%'"
+        ' The whole code is matched, as the summary counted it.
+        main_query_string = "Select " + query + " from [Search] where [ItemNo] like '" + selectedList.Replace("'", "''") + "'"
         dadapter = New OleDbDataAdapter(main_query_string, searchData)
         dadapter.Fill(dtMain)
 
@@ -172,8 +172,8 @@ Partial Public Class Obreza
 
         Label17.Text = "Showing Data for : Foreign Country - " + selectedList
 
-        ' Prefix match, so one country name also matches any longer name that starts with it.
-        main_query_string = "Select " + query + " from [Search] where [CountName] like '" + selectedList.Replace("'", "''") + "%'"
+        ' The whole name is matched, so a longer name that starts with it is not taken.
+        main_query_string = "Select " + query + " from [Search] where [CountName] like '" + selectedList.Replace("'", "''") + "'"
         dadapter = New OleDbDataAdapter(main_query_string, searchData)
         dadapter.Fill(dtMain)
 
@@ -228,7 +228,7 @@ Partial Public Class Obreza
 
         Label17.Text = "Showing Data for : Indian Port - " + selectedList
 
-        main_query_string = "Select " + query + " from [Search] where [Port] like '" + selectedList.Replace("'", "''") + "%'"
+        main_query_string = "Select " + query + " from [Search] where [Port] like '" + selectedList.Replace("'", "''") + "'"
         dadapter = New OleDbDataAdapter(main_query_string, searchData)
         dadapter.Fill(dtMain)
 
@@ -283,7 +283,7 @@ Partial Public Class Obreza
 
         Label17.Text = "Showing Data for : Mode of Transport - " + selectedList
 
-        main_query_string = "Select " + query + " from [Search] where [Mode] like '" + selectedList.Replace("'", "''") + "%'"
+        main_query_string = "Select " + query + " from [Search] where [Mode] like '" + selectedList.Replace("'", "''") + "'"
         dadapter = New OleDbDataAdapter(main_query_string, searchData)
         dadapter.Fill(dtMain)
 
@@ -337,7 +337,7 @@ Partial Public Class Obreza
 
         Label17.Text = "Showing Data for : Unit - " + selectedList
 
-        main_query_string = "Select " + query + " from [Search] where [Unit] like '" + selectedList.Replace("'", "''") + "%'"
+        main_query_string = "Select " + query + " from [Search] where [Unit] like '" + selectedList.Replace("'", "''") + "'"
         dadapter = New OleDbDataAdapter(main_query_string, searchData)
         dadapter.Fill(dtMain)
 

@@ -196,9 +196,10 @@ Public Class ViewTests
     End Sub
 
     ''' <summary>Job 11: the summary panel lists the results; a click shows only that entry's rows; Button16 shows all again; ToolStripButton1 hides and shows it;
-    ''' a new search clears the entry's label and Button16.</summary>
+    ''' a new search clears the entry's label and Button16. A country entry shows that country only, not a longer name starting with it.</summary>
     <Fact>
     Public Sub SummaryEntryFiltersAndButton16ClearsIt()
+        Db(Path.Combine("App_Data", "Data", "EMarch2020.accdb"), "update [ExportMarch2020] set [CountName] = 'United States Minor Outlying Islands' where [CountName] = 'United Kingdom'")
         WithSummary(Sub()
                         Assert.True(Main.FlowLayoutPanel5.Visible)
                         Dim entry = Main.ListBox6.Items.Cast(Of String).First(Function(s) s.StartsWith("Mumbai Air"))
@@ -213,6 +214,10 @@ Public Class ViewTests
                         Assert.True(Main.SplitContainer2.Panel1Collapsed)
                         Main.ToolStripButton1.PerformClick()
                         Assert.False(Main.SplitContainer2.Panel1Collapsed)
+                        Dim us = Main.ListBox5.Items.Cast(Of String).First(Function(s) s.StartsWith("United States - "))
+                        Main.ListBox5.SetSelected(Main.ListBox5.Items.IndexOf(us), True)
+                        Assert.All(Grid.AsEnumerable, Sub(r) Assert.Equal("United States", r("Foreign Country")))
+                        Assert.Equal(us, "United States - (" & Grid.Rows.Count & ")")
                         Main.ListBox6.SetSelected(Main.ListBox6.Items.IndexOf(entry), True)
                         Search()
                         Assert.Equal("", Main.Label17.Text)
