@@ -99,11 +99,10 @@ Partial Public Class Obreza
                 ' This check decides between overwriting a default-folder file and copying to a
                 ' user-chosen path.
                 If DefaultExcelPath.StartsWith(Application.StartupPath + "\Data In Excel\") = True Then
-                    ' The workbook is a copy of excel.dll, which serves as the template file.
-                    ' Stripping the name plus 5 characters for ".xlsx" leaves the folder. For
-                    ' example, the name "A-2019" is 6 characters, so 11 characters are cut from
-                    ' the end. Only this default-folder copy overwrites an existing file.
-                    fileToOpen.CopyTo(IO.Path.Combine(DefaultExcelPath.Substring(0, DefaultExcelPath.Length - ExcelSheetName.Length - 5), ExcelSheetName + ".xlsx"), True)
+                    ' The workbook is a copy of excel.dll, which serves as the template file,
+                    ' at the path chosen or made above. Only this default-folder copy overwrites
+                    ' an existing file.
+                    fileToOpen.CopyTo(DefaultExcelPath, True)
                 Else
                     ' A chosen path is copied without overwrite, and OverwritePrompt is off. An
                     ' existing file or a missing template ends the export before any sheet is

@@ -116,11 +116,8 @@ Partial Public Class Obreza
 
 
             If Globals.DefaultExcelPath.StartsWith(System.Windows.Forms.Application.StartupPath + "\Data In Excel\") Then
-                ' The workbook path is assumed to end in ExcelSheetName + ".xlsx", so the last 5 +
-                ' name-length characters are stripped to get the folder. For example, "C:\App\Data
-                ' In Excel\0801-June-2020-Im.xlsx" with a sheet name of 17 characters drops 22
-                ' characters and leaves "C:\App\Data In Excel\".
-                FI.CopyTo(Path.Combine((Globals.DefaultExcelPath.Substring(0, (Globals.DefaultExcelPath.Length - Globals.ExcelSheetName.Length - 5))), Globals.ExcelSheetName + ".xlsx"), True)
+                ' The template goes to the workbook path itself, whatever name was chosen.
+                FI.CopyTo(Globals.DefaultExcelPath, True)
             Else
                 ' Unlike CopyTo above, this call passes no overwrite flag.
                 My.Computer.FileSystem.CopyFile(System.Windows.Forms.Application.StartupPath + "\dll\excel.dll", Globals.DefaultExcelPath)

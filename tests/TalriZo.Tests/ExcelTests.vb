@@ -166,6 +166,26 @@ Public Class ExcelTests
         End Try
     End Sub
 
+    ''' <summary>Export-all through the dialog into the default folder under another name, from the button and the
+    ''' menu, writes that file.</summary>
+    <Fact>
+    Public Sub ExportAllToAnotherNameInTheDefaultFolderWritesThatFile()
+        Search()
+        Dim chosen = Application.StartupPath & "\Data In Excel\other.xlsx"
+        For Each export In {({"No", "No"}, CType(Sub() Main.Button2.PerformClick(), Action)), ({"No"}, Sub() Main.ExportAllDataToolStripMenuItem.PerformClick())}
+            File.Delete(Path.Combine(Folder, "other.xlsx"))
+            UI.Answer(export.Item1)
+            UI.Answer(Sub(f)
+                          f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
+                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                      End Sub)
+            UI.Run(export.Item2)
+            Using wb As New ClosedXML.Excel.XLWorkbook(Path.Combine(Folder, "other.xlsx"))
+                Assert.Equal("Data Sheet", Assert.Single(wb.Worksheets).Name)
+            End Using
+        Next
+    End Sub
+
     ''' <summary>Job 14: the reports window lists an export-all workbook; choosing it reloads its rows into the grid;
     ''' choosing it when its file is gone drops its row.</summary>
     <Fact>
