@@ -206,7 +206,7 @@ Partial Public Class Obreza
             Dim xlWorksheets As Excel.Workbook = xls.Workbooks.Add(ExcelPath)
             Dim SheetToFill As Excel.Worksheet = xlWorksheets.Worksheets.Item(1)
             ' Excel rejects sheet names longer than 31 characters or with forbidden characters.
-            ' The exception lands in the silent Catch.
+            ' The Catch shows the error.
             SheetToFill.Name = sheetname
             Dim range As Excel.Range
             SheetToFill.Activate()
@@ -273,6 +273,7 @@ Partial Public Class Obreza
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         Finally
             ' Quit and FinalReleaseComObject end the hidden Excel process even after an error.
             ' Failures during cleanup are ignored.

@@ -123,7 +123,7 @@ Partial Public Class Obreza
                         exportToExcel("Month", "Year")
                     ElseIf QuarterlyViewToolStripMenuItem1.Checked = True Then
                         ' A non-numeric year throws here, outside the inner Try. The outer Catch
-                        ' handles it and shows no message.
+                        ' shows its message.
                         Dim sy As Integer = Convert.ToInt32(syear.Text)
                         Dim ey As Integer = Convert.ToInt32(eyear.Text)
                         Try
@@ -163,8 +163,8 @@ Partial Public Class Obreza
                                 d.ShowDialog()
                             End If
                         Catch ex As Exception
-                            ' A failed quarterly export only releases the connection. No error
-                            ' dialog is shown, unlike the data-sheet branch.
+                            ' A failed quarterly export shows its error and releases the connection.
+                            MessageBox.Show(ex.Message)
                             If searchData.State.ToString = "Open" Then searchData.Close()
                             searchData.Dispose()
                             command1.Dispose()
@@ -215,6 +215,7 @@ Partial Public Class Obreza
                     MessageBox.Show("No Data Available :" + Environment.NewLine + " Export to Excel File Not Possible" + Environment.NewLine + "Please [Search] a data before exporting to Excel File", "No Data to Export", MessageBoxButtons.OK)
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
                 If searchData.State.ToString = "Open" Then searchData.Close()
                 searchData.Dispose()
                 command1.Dispose()

@@ -205,6 +205,7 @@ Partial Public Class Obreza
                         End If
 
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                         ' This compares the enum name of the connection state with "Open".
                         If Globals.searchData.State.ToString = "Open" Then
                             Globals.searchData.Close()
@@ -277,6 +278,7 @@ Partial Public Class Obreza
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
             If Globals.searchData.State.ToString = "Open" Then
                 Globals.searchData.Close()
             End If

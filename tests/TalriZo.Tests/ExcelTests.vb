@@ -55,6 +55,20 @@ Public Class ExcelTests
         End Using
     End Sub
 
+    ''' <summary>Selected cells under a product whose sheet name Excel refuses (over 31 characters): the error is shown.</summary>
+    <Fact>
+    Public Sub SelectedCellsWithATooLongSheetNameShowWhy()
+        Search()
+        Shown.Clear()
+        UI.Answer("Yes", "Yes")
+        UI.Run(Sub()
+                   Main.TextBox2.Text = "T-shirts of cotton, knitted"
+                   Main.DataGridView1.SelectAll()
+                   Main.Button2.PerformClick()
+               End Sub)
+        Assert.Contains(Shown, Function(s) s.Contains("31 characters"))
+    End Sub
+
     ''' <summary>Job 13: export-all writes one sheet per value of the checked view (or "Data Sheet"), each with
     ''' exactly its rows, the template's Sheet1 removed, and records each workbook in [ExcelReport].</summary>
     <Fact>
