@@ -18,7 +18,7 @@ Partial Public Class Obreza
                 connIMS = New OleDb.OleDbConnection(IMSConstring)
                 command = New OleDb.OleDbCommand("DELETE Bookmark.* FROM Bookmark where [Bookmark].[ID]=?", connIMS)
                 ' The node Name must hold the numeric bookmark ID. A non-numeric name, or no
-                ' selected node, raises an exception that is swallowed here.
+                ' selected node, raises an exception that is shown below.
                 command.Parameters.AddWithValue("?", CInt(SelectedBookMark))
                 connIMS.Open()
                 command.ExecuteNonQuery()
@@ -26,7 +26,7 @@ Partial Public Class Obreza
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         Finally
             ' The bookmark tree is refreshed in Finally, so it is reloaded even when the delete
             ' failed.
@@ -46,6 +46,8 @@ Partial Public Class Obreza
                 command.ExecuteNonQuery()
                 connIMS.Close()
             Catch ex As Exception
+                connIMS.Close()
+                MessageBox.Show(ex.Message)
             Finally
                 ToolStripButton19_Click(sender, e)
 

@@ -196,8 +196,11 @@ Partial Public Class Obreza
             If (SaveFileDialog1.ShowDialog() = DialogResult.OK) Then
                 DefaultExcelPath = SaveFileDialog1.FileName
             Else
-                ' On cancel the path resets to the default folder and nothing is written.
+                ' On cancel the path resets to the default folder, nothing is written and the
+                ' hidden Excel instance is ended.
                 DefaultExcelPath = Application.StartupPath & "\Data In Excel\"
+                xls.Quit()
+                System.Runtime.InteropServices.Marshal.FinalReleaseComObject(xls)
                 Exit Sub
             End If
         End If

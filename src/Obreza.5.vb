@@ -89,8 +89,11 @@ Partial Public Class Obreza
                 If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     DefaultExcelPath = SaveFileDialog1.FileName
                 Else
-                    ' On cancel, the path is reset to the default name and nothing is written.
+                    ' On cancel, the path is reset to the default name, nothing is written and the
+                    ' cursor and status are restored.
                     DefaultExcelPath = Application.StartupPath + "\Data In Excel\" + ExcelSheetName + ".xlsx"
+                    Cursor = Cursors.Arrow
+                    ToolStripStatusLabel1.Text = ""
                     Exit Sub
                 End If
             End If

@@ -605,7 +605,7 @@ Partial Public Class Obreza
             filename = filename & "_"
         End If
         If ListBox2.SelectedItems.Count > 0 Then
-            For Each item As System.Object In ListBox1.SelectedItems
+            For Each item As System.Object In ListBox2.SelectedItems
                 filename = filename & "-" & item.ToString
             Next
         End If

@@ -102,6 +102,8 @@ Partial Public Class Obreza
                 ' On cancel the path is reset to the default-folder name, so the next dialog
                 ' starts from that name.
                 Globals.DefaultExcelPath = System.Windows.Forms.Application.StartupPath + "\Data In Excel\" + Globals.ExcelSheetName + ".xlsx"
+                Cursor = Cursors.Arrow
+                ToolStripStatusLabel1.Text = ""
 
                 Exit Sub
             End If
