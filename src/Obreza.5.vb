@@ -89,8 +89,11 @@ Partial Public Class Obreza
                 If SaveFileDialog1.ShowDialog = System.Windows.Forms.DialogResult.OK Then
                     DefaultExcelPath = SaveFileDialog1.FileName
                 Else
-                    ' On cancel, the path is reset to the default name and nothing is written.
+                    ' On cancel, the path is reset to the default name, nothing is written and the
+                    ' cursor and status are restored.
                     DefaultExcelPath = Application.StartupPath + "\Data In Excel\" + ExcelSheetName + ".xlsx"
+                    Cursor = Cursors.Arrow
+                    ToolStripStatusLabel1.Text = ""
                     Exit Sub
                 End If
             End If
@@ -99,11 +102,10 @@ Partial Public Class Obreza
                 ' This check decides between overwriting a default-folder file and copying to a
                 ' user-chosen path.
                 If DefaultExcelPath.StartsWith(Application.StartupPath + "\Data In Excel\") = True Then
-                    ' The workbook is a copy of excel.dll, which serves as the template file.
-                    ' Stripping the name plus 5 characters for ".xlsx" leaves the folder. For
-                    ' example, the name "A-2019" is 6 characters, so 11 characters are cut from
-                    ' the end. Only this default-folder copy overwrites an existing file.
-                    fileToOpen.CopyTo(IO.Path.Combine(DefaultExcelPath.Substring(0, DefaultExcelPath.Length - ExcelSheetName.Length - 5), ExcelSheetName + ".xlsx"), True)
+                    ' The workbook is a copy of excel.dll, which serves as the template file,
+                    ' at the path chosen or made above. Only this default-folder copy overwrites
+                    ' an existing file.
+                    fileToOpen.CopyTo(DefaultExcelPath, True)
                 Else
                     ' A chosen path is copied without overwrite, and OverwritePrompt is off. An
                     ' existing file or a missing template ends the export before any sheet is
@@ -124,7 +126,7 @@ Partial Public Class Obreza
                         exportToExcel("Month", "Year")
                     ElseIf QuarterlyViewToolStripMenuItem1.Checked = True Then
                         ' A non-numeric year throws here, outside the inner Try. The outer Catch
-                        ' handles it and shows no message.
+                        ' shows its message.
                         Dim sy As Integer = Convert.ToInt32(syear.Text)
                         Dim ey As Integer = Convert.ToInt32(eyear.Text)
                         Try
@@ -164,8 +166,8 @@ Partial Public Class Obreza
                                 d.ShowDialog()
                             End If
                         Catch ex As Exception
-                            ' A failed quarterly export only releases the connection. No error
-                            ' dialog is shown, unlike the data-sheet branch.
+                            ' A failed quarterly export shows its error and releases the connection.
+                            MessageBox.Show(ex.Message)
                             If searchData.State.ToString = "Open" Then searchData.Close()
                             searchData.Dispose()
                             command1.Dispose()
@@ -216,6 +218,7 @@ Partial Public Class Obreza
                     MessageBox.Show("No Data Available :" + Environment.NewLine + " Export to Excel File Not Possible" + Environment.NewLine + "Please [Search] a data before exporting to Excel File", "No Data to Export", MessageBoxButtons.OK)
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
                 If searchData.State.ToString = "Open" Then searchData.Close()
                 searchData.Dispose()
                 command1.Dispose()

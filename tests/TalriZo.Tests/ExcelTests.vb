@@ -55,6 +55,20 @@ Public Class ExcelTests
         End Using
     End Sub
 
+    ''' <summary>Selected cells under a product whose sheet name Excel refuses (over 31 characters): the error is shown.</summary>
+    <Fact>
+    Public Sub SelectedCellsWithATooLongSheetNameShowWhy()
+        Search()
+        Shown.Clear()
+        UI.Answer("Yes", "Yes")
+        UI.Run(Sub()
+                   Main.TextBox2.Text = "T-shirts of cotton, knitted"
+                   Main.DataGridView1.SelectAll()
+                   Main.Button2.PerformClick()
+               End Sub)
+        Assert.Contains(Shown, Function(s) s.Contains("31 characters"))
+    End Sub
+
     ''' <summary>Job 13: export-all writes one sheet per value of the checked view (or "Data Sheet"), each with
     ''' exactly its rows, the template's Sheet1 removed, and records each workbook in [ExcelReport].</summary>
     <Fact>
@@ -85,6 +99,41 @@ Public Class ExcelTests
         Assert.Equal(reports + views.Count, rows.Count)
         Assert.Equal("Export - 61091000-December-2021-Ex.xlsx", rows(rows.Count - 1)("FileName"))
         Assert.Equal(Book, CStr(rows(rows.Count - 1)("Path")).Replace("\", "/"))
+    End Sub
+
+    ''' <summary>Country and country-vs-port export-all: a sheet holds its own value's rows only (Sudan, not South
+    ''' Sudan); a sheet that cannot be written (a name over 31 characters) shows its error, and no success.</summary>
+    <Fact>
+    Public Sub ExportAllSheetsHoldTheirValueOnlyAndShowFailures()
+        Search()
+        Dim tempEI = Path.Combine(Path.GetTempPath(), "tempEI.accdb")
+        Db(tempEI, "update [Search] set [CountName] = 'South Sudan', [Port] = 'Nhava Sheva Sea' where [CountName] = 'Japan'")
+        Db(tempEI, "update [Search] set [CountName] = 'Sudan' where [CountName] = 'United States'")
+        Dim export = Sub(view As Func(Of ToolStripMenuItem), expected As String())
+                         Shown.Clear()
+                         UI.Answer("No", "Yes")
+                         Try
+                             UI.Run(Sub()
+                                        Globals._val = 0
+                                        view().PerformClick()
+                                        Main.Button2.PerformClick()
+                                        view().PerformClick()
+                                    End Sub)
+                         Finally
+                             Globals._val = 1
+                         End Try
+                         Assert.Equal(expected.OrderBy(Function(x) x), Sheets().OrderBy(Function(x) x))
+                     End Sub
+        export(Function() Main.CountryWiseViewToolStripMenuItem1, {"Sudan=Sudan", "South Sudan=South Sudan"})
+        export(Function() Main.CountryVsPortToolStripMenuItem, {"Sudan-Nhava Sheva Sea =Sudan", "South Sudan-Nhava Sheva Sea =South Sudan"})
+        Assert.Contains(Shown, Function(s) s.Contains("File Has Been Saved Successfully"))
+        Db(tempEI, "update [Search] set [CountName] = 'Saint Vincent and the Grenadines' where [CountName] = 'Sudan'")
+        For Each v In {({"South Sudan=South Sudan"}, CType(Function() Main.CountryWiseViewToolStripMenuItem1, Func(Of ToolStripMenuItem))),
+                       ({"South Sudan-Nhava Sheva Sea =South Sudan"}, Function() Main.CountryVsPortToolStripMenuItem)}
+            export(v.Item2, v.Item1)
+            Assert.Contains(Shown, Function(s) s.Contains("31 characters"))
+            Assert.DoesNotContain(Shown, Function(s) s.Contains("File Has Been Saved Successfully"))
+        Next
     End Sub
 
     ''' <summary>The menu's export-all splits the month view by month name alone, and shows the saved
@@ -129,6 +178,26 @@ Public Class ExcelTests
         Finally
             File.Delete(chosen)
         End Try
+    End Sub
+
+    ''' <summary>Export-all through the dialog into the default folder under another name, from the button and the
+    ''' menu, writes that file.</summary>
+    <Fact>
+    Public Sub ExportAllToAnotherNameInTheDefaultFolderWritesThatFile()
+        Search()
+        Dim chosen = Application.StartupPath & "\Data In Excel\other.xlsx"
+        For Each export In {({"No", "No"}, CType(Sub() Main.Button2.PerformClick(), Action)), ({"No"}, Sub() Main.ExportAllDataToolStripMenuItem.PerformClick())}
+            File.Delete(Path.Combine(Folder, "other.xlsx"))
+            UI.Answer(export.Item1)
+            UI.Answer(Sub(f)
+                          f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
+                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                      End Sub)
+            UI.Run(export.Item2)
+            Using wb As New ClosedXML.Excel.XLWorkbook(Path.Combine(Folder, "other.xlsx"))
+                Assert.Equal("Data Sheet", Assert.Single(wb.Worksheets).Name)
+            End Using
+        Next
     End Sub
 
     ''' <summary>Job 14: the reports window lists an export-all workbook; choosing it reloads its rows into the grid;
