@@ -73,6 +73,9 @@ Public Class CopyProgress
         ControlBox = True
         If e.Cancelled Then
             Label2.Text = "Files Copy Cancelled"
+        ElseIf e.Error IsNot Nothing Then
+            Label2.Text = "Files Copy Failed"
+            MessageBox.Show(e.Error.Message)
         Else
             Label2.Text = "Files Copied Succesfully"
             Me.BringToFront()

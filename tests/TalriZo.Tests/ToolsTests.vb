@@ -62,6 +62,26 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>Job 23: a backup that cannot copy (a file named "Obreza Backup" in the chosen folder) says why, not that the files were copied.</summary>
+    <Fact>
+    Public Sub BackupThatCannotCopySaysWhy()
+        Dim chosen = Path.Combine(Path.GetTempPath(), "TalriZo" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(chosen)
+        File.WriteAllText(Path.Combine(chosen, "Obreza Backup"), "")
+        Try
+            Shown.Clear()
+            UI.Answer("OK", "OK")
+            UI.Run(Sub()
+                       Main.FolderBrowserDialog1.SelectedPath = chosen
+                       Main.BackupDataToolStripMenuItem.PerformClick()
+                   End Sub)
+            Assert.Contains(Shown, Function(s) s.Contains("Files Copy Failed"))
+            Assert.DoesNotContain(Shown, Function(s) s.Contains("Files Copied Succesfully"))
+        Finally
+            Directory.Delete(chosen, True)
+        End Try
+    End Sub
+
     ''' <summary>Job 24: Subscribed lists the months that have a data file; Not Subscribed all the others.</summary>
     <Fact>
     Public Sub SubscriptionListsSplitMonthsByDataFiles()
