@@ -58,7 +58,8 @@ Public Class frmsavesearch
                 command1.ExecuteNonQuery()
                 RecombCon.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                Exit Sub
             Finally
                 RecombCon.Close()
                 RecombCon.Dispose()
@@ -97,7 +98,8 @@ Public Class frmsavesearch
                         Obreza.TabControl2.Visible = False
                         MessageBox.Show("Data Populated Successfully")
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message)
+                        Exit Sub
                     Finally
 
                     End Try

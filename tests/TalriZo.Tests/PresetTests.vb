@@ -122,6 +122,25 @@ Public Class PresetTests
         Assert.Single(Db("imsDB.accdb", "select * from [SavedSearch] where [SearchID] = 'Search1'").Rows)
     End Sub
 
+    ''' <summary>Job 17: the Export sample Search1 viewed with Import chosen says why it cannot be copied, not "Data Populated Successfully".</summary>
+    <Fact>
+    Public Sub SavedSearchThatCannotBeCopiedSaysWhy()
+        Search("61091000")
+        Shown.Clear()
+        Pick("Search1")
+        UI.Answer("View Selected", "Yes", "OK")
+        Try
+            UI.Run(Sub()
+                       Main.RadioButton2.Checked = True
+                       Main.ToolStripMenuItem4.PerformClick()
+                   End Sub)
+        Finally
+            UI.Run(Sub() Main.RadioButton1.Checked = True)
+        End Try
+        Assert.Contains(Shown, Function(s) s.Contains("Imported Product Description"))
+        Assert.DoesNotContain(Shown, Function(s) s.Contains("Data Populated Successfully"))
+    End Sub
+
     ''' <summary>Job 18: refused without criteria; Yes stores the form's criteria; No opens the preferences.</summary>
     <Fact>
     Public Sub SaveQueryStoresFormCriteriaOrOpensPreferences()
