@@ -157,6 +157,27 @@ Public Class ExcelTests
         Assert.Equal(0, Db("imsDB.accdb", "select * from [ExcelReport] where [ID] = " & id).Rows.Count)
     End Sub
 
+    ''' <summary>Job 14: a workbook with a sheet the user added (no data columns) says why it cannot be loaded, not "Data Populated Successfully".</summary>
+    <Fact>
+    Public Sub ExcelReportWithAForeignSheetSaysWhy()
+        Search()
+        UI.Answer("No", "Yes")
+        UI.Run(Sub() Main.Button2.PerformClick())
+        Using wb As New ClosedXML.Excel.XLWorkbook(Book)
+            wb.AddWorksheet("Notes").Cell(1, 1).Value = "Checked"
+            wb.Save()
+        End Using
+        UI.Run(Sub() Main.ToolStripButton15.PerformClick())
+        Shown.Clear()
+        UI.Run(Sub()
+                   Dim frm = Application.OpenForms.OfType(Of frmExcelReports).Single
+                   frm.ListView1.Items.Cast(Of ListViewItem).Last.Selected = True
+                   frm.Close()
+               End Sub)
+        Assert.NotEmpty(Shown)
+        Assert.DoesNotContain(Shown, Function(s) s.Contains("Data Populated Successfully"))
+    End Sub
+
     ''' <summary>Job 15: View > Excel Data creates the missing folder on request and opens it in Explorer, as
     ''' Dialog1's link does; a recording explorer.exe first on PATH keeps the argument it gets.</summary>
     <Fact>
