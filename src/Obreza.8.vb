@@ -152,7 +152,7 @@ Partial Public Class Obreza
             ' SELECT ... INTO creates a table named after SearchName inside SaveSearch.accdb,
             ' using the current column list in query. It runs after the SavedSearch row is
             ' written, so a failure here leaves that row without a matching table.
-            Dim stat As String = "SELECT " + query + " INTO [" + SearchName + "] IN 'SaveSearch.accdb' from [Search]"
+            Dim stat As String = "SELECT " + query + " INTO [" + SearchName + "] IN '" + Application.StartupPath + "\SaveSearch.accdb' from [Search]"
             command1 = New OleDbCommand(stat, searchData)
             searchData.Open()
             command1.ExecuteNonQuery()

@@ -21,7 +21,7 @@ Public Class frmsavesearch
             ' SaveSearch.accdb. With no current cell this throws, and the outer Catch shows the
             ' corrupted-data message.
             Dim SearchNo As String = Me.DataGridView1.Item(0, Me.DataGridView1.CurrentCell.RowIndex).Value
-            Dim RecombCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=SaveSearch.accdb")
+            Dim RecombCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + Application.StartupPath + "\SaveSearch.accdb")
             ' The temp database is always rebuilt from a copy of dll\db.dll, so each view
             ' starts from that template. Only a missing file is handled here; other IO
             ' errors reach the outer Catch.
@@ -151,6 +151,10 @@ Public Class frmsavesearch
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Me.Cursor = Cursors.WaitCursor
+        If Me.DataGridView1.CurrentCell Is Nothing Then
+            Me.Cursor = Cursors.Default
+            Exit Sub
+        End If
         Dim SearchNo As String = Me.DataGridView1.Item(0, Me.DataGridView1.CurrentCell.RowIndex).Value
         ' The sample search is recognised only by this exact ID.
         If SearchNo = "Search1" Then
@@ -158,7 +162,7 @@ Public Class frmsavesearch
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
-        Dim RecombCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=SaveSearch.accdb")
+        Dim RecombCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + Application.StartupPath + "\SaveSearch.accdb")
         Dim IMScon As New OleDb.OleDbConnection(IMSConstring)
         ' The list entry is removed before the table is dropped, so a failed DROP leaves the table
         ' with no list entry.

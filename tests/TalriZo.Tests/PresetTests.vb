@@ -141,6 +141,30 @@ Public Class PresetTests
         Assert.DoesNotContain(Shown, Function(s) s.Contains("Data Populated Successfully"))
     End Sub
 
+    ''' <summary>Job 17: Delete with no saved searches listed does nothing and gives the cursor back.</summary>
+    <Fact>
+    Public Sub DeleteWithNoSavedSearchesDoesNothing()
+        Db("imsDB.accdb", "create table [SavedSearchKept] as select * from [SavedSearch]; delete from [SavedSearch]")
+        Dim err As Exception = Nothing, cursor As Cursor = Nothing
+        Try
+            UI.Answer("OK")
+            UI.Answer(Sub(f)
+                          Try
+                              CType(f, frmsavesearch).Button3.PerformClick()
+                          Catch ex As Exception
+                              err = ex
+                          End Try
+                          cursor = f.Cursor
+                          f.Close()
+                      End Sub)
+            Click(Function() Main.ToolStripMenuItem4)
+        Finally
+            Db("imsDB.accdb", "insert into [SavedSearch] select * from [SavedSearchKept]; drop table [SavedSearchKept]")
+        End Try
+        Assert.Null(err)
+        Assert.Equal(Cursors.Default, cursor)
+    End Sub
+
     ''' <summary>Job 18: refused without criteria; Yes stores the form's criteria; No opens the preferences.</summary>
     <Fact>
     Public Sub SaveQueryStoresFormCriteriaOrOpensPreferences()
