@@ -133,7 +133,7 @@ Partial Public Class Obreza
             ' OLE DB binds the ? placeholders by position, not by name, so the AddWithValue calls
             ' must stay in the same order as SearchID and SearchParameters. Date and time go in as
             ' Access #...# literals instead.
-            cmd.CommandText = "Insert into [SavedSearch](SearchID, SearchParameters, SearchDate, SearchTime) Values(?,?,#" + DateTime.Now.ToShortDateString() + "#,#" + DateTime.Now.ToLocalTime() + "#)"
+            cmd.CommandText = "Insert into [SavedSearch](SearchID, SearchParameters, SearchDate, SearchTime) Values(?,?,#" + DateTime.Now.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) + "#,#" + DateTime.Now.ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#)"
             cmd.Parameters.AddWithValue("@SearchID", SearchName)
             cmd.Parameters.AddWithValue("@SearchParameters", sParam)
             cmd.Connection = conn
@@ -215,7 +215,7 @@ Partial Public Class Obreza
             Try
                 connObreza = New OleDbConnection(IMSConstring)
                 ' The values bind by position, so they must follow the column order in the Insert.
-                Dim cmd As OleDbCommand = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,#" + Date.Now + "#)", connObreza)
+                Dim cmd As OleDbCommand = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,#" + Date.Now.ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#)", connObreza)
                 ' Unset module values are stored as empty strings rather than nulls.
                 cmd.Parameters.AddWithValue("@Type", If(type, ""))
                 cmd.Parameters.AddWithValue("@ITCCode", strc1)

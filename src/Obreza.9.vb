@@ -228,7 +228,7 @@ Partial Public Class Obreza
         Dim dt2 As Date = System.DateTime.Now
 
         ' The update has no WHERE clause, so it writes every row in [counter].
-        command1.CommandText = "update [counter] set [AppCT] = #" & CStr(DateTime.Now) & "#," & _
+        command1.CommandText = "update [counter] set [AppCT] = #" & DateTime.Now.ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "#," & _
         "[AppDuration] = '" & Convert.ToString(DateDiff(DateInterval.Second, dt1, dt2)) & "'"
 
         command1.Connection = connObreza

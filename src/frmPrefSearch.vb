@@ -249,7 +249,7 @@ Public Class frmPrefSearch
 
             connObreza = New OleDbConnection(IMSConstring)
             Dim cmdsearch As OleDbCommand
-            cmdsearch = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,#" + DateTime.Now + "#)", connObreza)
+            cmdsearch = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,#" + DateTime.Now.ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "#)", connObreza)
             ' OleDb ignores the parameter names, so these must be added in the same order as the
             ' column list.
             cmdsearch.Parameters.AddWithValue("?", type)
@@ -502,7 +502,7 @@ Public Class frmPrefSearch
                 Dim cmdsearch As OleDbCommand
                 ' row_id comes from the hidden ID column and is joined into the statement. The
                 ' other values are positional parameters.
-                cmdsearch = New OleDbCommand("Update [SavedQuery] Set [Type]=?,[ITCCode]=?,[ItemDescription]=?,[Mode]=?,[Currency]=?,[Country]=?,[Port]=?,[Date Modified]=#" + DateTime.Now + "# where [ID]=" + row_id, connObreza)
+                cmdsearch = New OleDbCommand("Update [SavedQuery] Set [Type]=?,[ITCCode]=?,[ItemDescription]=?,[Mode]=?,[Currency]=?,[Country]=?,[Port]=?,[Date Modified]=#" + DateTime.Now.ToString("MM/dd/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "# where [ID]=" + row_id, connObreza)
                 cmdsearch.Parameters.AddWithValue("?", type)
                 cmdsearch.Parameters.AddWithValue("?", itc_code)
                 cmdsearch.Parameters.AddWithValue("?", item_des)

@@ -47,7 +47,7 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ' Access SQL to SQLite: "DELETE t.* FROM" / "DELETE * FROM" -> "DELETE FROM"; ";)" -> ")";
-        ' "SELECT [DISTINCT] TOP n ..." -> "... LIMIT n"; each ? (in order) and #date# -> a parameter.
+        ' "SELECT [DISTINCT] TOP n ..." -> "... LIMIT n"; each ? (in order) and #date# (month first, as Access reads it) -> a parameter.
         Private Function Sql(q As String) As Mono.Data.Sqlite.SqliteCommand
             Dim conn As OleDbConnection = CType(Connection, OleDbConnection)
             conn.LoadSheets(q)
@@ -64,7 +64,7 @@ Namespace Global.System.Data.OleDb
                         cmd.Parameters.AddWithValue(name, Params(n).Value)
                         n += 1
                     Else
-                        cmd.Parameters.AddWithValue(name, Date.Parse(m.Value.Trim("#"c)))
+                        cmd.Parameters.AddWithValue(name, Date.Parse(m.Value.Trim("#"c), Globalization.CultureInfo.InvariantCulture))
                     End If
                     Return name
                 End Function)

@@ -225,6 +225,31 @@ Public Class PresetTests
         Assert.NotEqual(rows(0)("ID"), rows(2)("ID"))
     End Sub
 
+    ''' <summary>Job 19: a preset saved where dates are written day first (en-GB) is dated today.</summary>
+    <Fact>
+    Public Sub PresetSavedInDayFirstLocaleIsDatedToday()
+        Dim err As Exception = Nothing
+        UI.Answer(Sub(f)
+                      Dim p = CType(f, frmPrefSearch)
+                      Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                      Try
+                          p.Button5.PerformClick()
+                          p.TextBox1.Text = "8471"
+                          Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                          p.Button5.PerformClick()
+                      Catch ex As Exception
+                          err = ex
+                      Finally
+                          Threading.Thread.CurrentThread.CurrentCulture = culture
+                      End Try
+                      f.Close()
+                  End Sub)
+        UI.Answer("Yes")
+        Prefs()
+        Assert.Null(err)
+        Assert.Equal(Date.Today, CDate(Newest("SavedQuery")("Date Modified")).Date)
+    End Sub
+
     ''' <summary>Job 19: View Data shows a main-form preset's rows and total over chosen and latest months;
     ''' MonthYear refuses reversed ranges (and nothing runs) and skips months without files.</summary>
     <Fact>
