@@ -249,7 +249,7 @@ Public Class frmPrefSearch
 
             connObreza = New OleDbConnection(IMSConstring)
             Dim cmdsearch As OleDbCommand
-            cmdsearch = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,#" + DateTime.Now + "#)", connObreza)
+            cmdsearch = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,?)", connObreza)
             ' OleDb ignores the parameter names, so these must be added in the same order as the
             ' column list.
             cmdsearch.Parameters.AddWithValue("?", type)
@@ -262,6 +262,7 @@ Public Class frmPrefSearch
             cmdsearch.Parameters.AddWithValue("?", If(ComboBox4.SelectedIndex > 0, ComboBox4.Text, ""))
             cmdsearch.Parameters.AddWithValue("?", If(_countryname, ""))
             cmdsearch.Parameters.AddWithValue("?", If(_portname, ""))
+            cmdsearch.Parameters.Add("?", OleDbType.Date).Value = DateTime.Now
             If connObreza.State.ToString = "Open" Then connObreza.Close()
             connObreza.Open()
             cmdsearch.ExecuteNonQuery()
@@ -502,7 +503,7 @@ Public Class frmPrefSearch
                 Dim cmdsearch As OleDbCommand
                 ' row_id comes from the hidden ID column and is joined into the statement. The
                 ' other values are positional parameters.
-                cmdsearch = New OleDbCommand("Update [SavedQuery] Set [Type]=?,[ITCCode]=?,[ItemDescription]=?,[Mode]=?,[Currency]=?,[Country]=?,[Port]=?,[Date Modified]=#" + DateTime.Now + "# where [ID]=" + row_id, connObreza)
+                cmdsearch = New OleDbCommand("Update [SavedQuery] Set [Type]=?,[ITCCode]=?,[ItemDescription]=?,[Mode]=?,[Currency]=?,[Country]=?,[Port]=?,[Date Modified]=? where [ID]=" + row_id, connObreza)
                 cmdsearch.Parameters.AddWithValue("?", type)
                 cmdsearch.Parameters.AddWithValue("?", itc_code)
                 cmdsearch.Parameters.AddWithValue("?", item_des)
@@ -510,6 +511,7 @@ Public Class frmPrefSearch
                 cmdsearch.Parameters.AddWithValue("?", If(ComboBox4.SelectedIndex > 0, ComboBox4.Text, ""))
                 cmdsearch.Parameters.AddWithValue("?", If(_countryname, ""))
                 cmdsearch.Parameters.AddWithValue("?", If(_portname, ""))
+                cmdsearch.Parameters.Add("?", OleDbType.Date).Value = DateTime.Now
                 If connObreza.State.ToString = "Open" Then connObreza.Close()
                 connObreza.Open()
                 cmdsearch.ExecuteNonQuery()

@@ -122,6 +122,49 @@ Public Class PresetTests
         Assert.Single(Db("imsDB.accdb", "select * from [SavedSearch] where [SearchID] = 'Search1'").Rows)
     End Sub
 
+    ''' <summary>Job 17: the Export sample Search1 viewed with Import chosen says why it cannot be copied, not "Data Populated Successfully".</summary>
+    <Fact>
+    Public Sub SavedSearchThatCannotBeCopiedSaysWhy()
+        Search("61091000")
+        Shown.Clear()
+        Pick("Search1")
+        UI.Answer("View Selected", "Yes", "OK")
+        Try
+            UI.Run(Sub()
+                       Main.RadioButton2.Checked = True
+                       Main.ToolStripMenuItem4.PerformClick()
+                   End Sub)
+        Finally
+            UI.Run(Sub() Main.RadioButton1.Checked = True)
+        End Try
+        Assert.Contains(Shown, Function(s) s.Contains("Imported Product Description"))
+        Assert.DoesNotContain(Shown, Function(s) s.Contains("Data Populated Successfully"))
+    End Sub
+
+    ''' <summary>Job 17: Delete with no saved searches listed does nothing and gives the cursor back.</summary>
+    <Fact>
+    Public Sub DeleteWithNoSavedSearchesDoesNothing()
+        Db("imsDB.accdb", "create table [SavedSearchKept] as select * from [SavedSearch]; delete from [SavedSearch]")
+        Dim err As Exception = Nothing, cursor As Cursor = Nothing
+        Try
+            UI.Answer("OK")
+            UI.Answer(Sub(f)
+                          Try
+                              CType(f, frmsavesearch).Button3.PerformClick()
+                          Catch ex As Exception
+                              err = ex
+                          End Try
+                          cursor = f.Cursor
+                          f.Close()
+                      End Sub)
+            Click(Function() Main.ToolStripMenuItem4)
+        Finally
+            Db("imsDB.accdb", "insert into [SavedSearch] select * from [SavedSearchKept]; drop table [SavedSearchKept]")
+        End Try
+        Assert.Null(err)
+        Assert.Equal(Cursors.Default, cursor)
+    End Sub
+
     ''' <summary>Job 18: refused without criteria; Yes stores the form's criteria; No opens the preferences.</summary>
     <Fact>
     Public Sub SaveQueryStoresFormCriteriaOrOpensPreferences()
@@ -202,6 +245,31 @@ Public Class PresetTests
         Assert.Equal({"Import", "US Dollar", "China"}, {rows(0)("Type"), rows(0)("Currency"), rows(0)("Country")})
         Assert.Equal({rows(0)("ID"), "Import", "8517", "US Dollar", "China"}, {rows(1)("ID"), rows(1)("Type"), rows(1)("ITCCode"), rows(1)("Currency"), rows(1)("Country")})
         Assert.NotEqual(rows(0)("ID"), rows(2)("ID"))
+    End Sub
+
+    ''' <summary>Job 19: a preset saved where dates are written day first (en-GB) is dated today.</summary>
+    <Fact>
+    Public Sub PresetSavedInDayFirstLocaleIsDatedToday()
+        Dim err As Exception = Nothing
+        UI.Answer(Sub(f)
+                      Dim p = CType(f, frmPrefSearch)
+                      Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                      Try
+                          p.Button5.PerformClick()
+                          p.TextBox1.Text = "8471"
+                          Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                          p.Button5.PerformClick()
+                      Catch ex As Exception
+                          err = ex
+                      Finally
+                          Threading.Thread.CurrentThread.CurrentCulture = culture
+                      End Try
+                      f.Close()
+                  End Sub)
+        UI.Answer("Yes")
+        Prefs()
+        Assert.Null(err)
+        Assert.Equal(Date.Today, CDate(Newest("SavedQuery")("Date Modified")).Date)
     End Sub
 
     ''' <summary>Job 19: View Data shows a main-form preset's rows and total over chosen and latest months;
