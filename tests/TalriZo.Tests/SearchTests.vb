@@ -297,6 +297,7 @@ Public Class SearchTests
                    Grid.Rows(0)("Exported Product Description") = DBNull.Value
                    Main.DoesNotContainToolStripMenuItem.PerformClick()
                    Assert.Equal(3, Grid.Rows.Count)
+                   Main.ClearFilterToolStripMenuItem.PerformClick()
                End Sub)
     End Sub
 
