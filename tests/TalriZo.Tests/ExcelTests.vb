@@ -164,20 +164,27 @@ Public Class ExcelTests
         Dim chosen = Path.Combine(Path.GetTempPath(), "talrizo-chosen.xlsx")
         File.WriteAllText(chosen, "")
         Try
-            For Each export In {({"No", "No"}, CType(Sub() Main.Button2.PerformClick(), Action)), ({"No"}, Sub() Main.ExportAllDataToolStripMenuItem.PerformClick())}
-                Shown.Clear()
-                UI.Answer(export.Item1)
-                UI.Answer(Sub(f)
-                              f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
-                              f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
-                          End Sub)
-                UI.Run(export.Item2)
-                Assert.Contains(Shown, Function(s) s.Contains("already exists"))
-                Assert.Equal(0L, New FileInfo(chosen).Length)
-            Next
+            ExportAllThroughDialog(chosen, Sub()
+                                               Assert.Contains(Shown, Function(s) s.Contains("already exists"))
+                                               Assert.Equal(0L, New FileInfo(chosen).Length)
+                                           End Sub)
         Finally
             File.Delete(chosen)
         End Try
+    End Sub
+
+    ''' <summary>Export-all from the button and from the menu, each choosing path in the save dialog, then check.</summary>
+    Private Sub ExportAllThroughDialog(chosen As String, check As Action)
+        For Each export In {({"No", "No"}, CType(Sub() Main.Button2.PerformClick(), Action)), ({"No"}, Sub() Main.ExportAllDataToolStripMenuItem.PerformClick())}
+            Shown.Clear()
+            UI.Answer(export.Item1)
+            UI.Answer(Sub(f)
+                          f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
+                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                      End Sub)
+            UI.Run(export.Item2)
+            check()
+        Next
     End Sub
 
     ''' <summary>Export-all through the dialog into the default folder under another name, from the button and the
@@ -186,18 +193,13 @@ Public Class ExcelTests
     Public Sub ExportAllToAnotherNameInTheDefaultFolderWritesThatFile()
         Search()
         Dim chosen = Application.StartupPath & "\Data In Excel\other.xlsx"
-        For Each export In {({"No", "No"}, CType(Sub() Main.Button2.PerformClick(), Action)), ({"No"}, Sub() Main.ExportAllDataToolStripMenuItem.PerformClick())}
-            File.Delete(Path.Combine(Folder, "other.xlsx"))
-            UI.Answer(export.Item1)
-            UI.Answer(Sub(f)
-                          f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = chosen
-                          f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
-                      End Sub)
-            UI.Run(export.Item2)
-            Using wb As New ClosedXML.Excel.XLWorkbook(Path.Combine(Folder, "other.xlsx"))
-                Assert.Equal("Data Sheet", Assert.Single(wb.Worksheets).Name)
-            End Using
-        Next
+        File.Delete(Path.Combine(Folder, "other.xlsx"))
+        ExportAllThroughDialog(chosen, Sub()
+                                           Using wb As New ClosedXML.Excel.XLWorkbook(Path.Combine(Folder, "other.xlsx"))
+                                               Assert.Equal("Data Sheet", Assert.Single(wb.Worksheets).Name)
+                                           End Using
+                                           File.Delete(Path.Combine(Folder, "other.xlsx"))
+                                       End Sub)
     End Sub
 
     ''' <summary>Job 14: the reports window lists an export-all workbook; choosing it reloads its rows into the grid;
