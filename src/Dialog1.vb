@@ -15,14 +15,14 @@ Public Class Dialog1
     ''' </summary>
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked = True Then
-            Globals._val = 1
+            Globals.MsgState = 1
         Else
-            Globals._val = 0
+            Globals.MsgState = 0
         End If
 
         Dim myconn As New OleDb.OleDbConnection(obrezaConstring)
         Dim command1 As New OleDb.OleDbCommand("UPDATE AppSettings SET [msgState] = ?", myconn)
-        command1.Parameters.AddWithValue("@msgState", Globals._val)
+        command1.Parameters.AddWithValue("@msgState", Globals.MsgState)
         myconn.Open()
         command1.ExecuteNonQuery()
         myconn.Close()

@@ -4,19 +4,19 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Sets the value filter of the next search: radioclick 1 less than, 2 greater than, 3 between
+    ''' Sets the value filter of the next search: ValueFilterType 1 less than, 2 greater than, 3 between
     ''' Value and Value2.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         If RadioButton1.Checked Then
-            Globals.radioclick = 1
+            Globals.ValueFilterType = 1
         ElseIf RadioButton2.Checked Then
-            Globals.radioclick = 2
+            Globals.ValueFilterType = 2
         Else
-            Globals.radioclick = 3
+            Globals.ValueFilterType = 3
         End If
         Globals.Value = Val(TextBox1.Text)
-        If Globals.radioclick = 3 Then
+        If Globals.ValueFilterType = 3 Then
             Globals.Value2 = Val(TextBox2.Text)
         Else
             Globals.Value2 = 0

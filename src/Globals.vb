@@ -23,8 +23,8 @@ Module Globals
     Public Low_ID As Integer = 1
     Public High_ID As Integer = 1000
     Public DataTable_Universal As DataTable = Nothing
-    Public ms As New AutoCompleteStringCollection
-    Public ms2 As New AutoCompleteStringCollection
+    Public ITCAutoCompleteSource As New AutoCompleteStringCollection
+    Public ItemAutoCompleteSource As New AutoCompleteStringCollection
     Public field As String
     Public ITC_Split() As String
     Public ITC_len As Integer
@@ -46,8 +46,8 @@ Module Globals
     Public IMSConstring As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=imsDB.accdb"
     Public MonthArray() As String = {"January", "February", "March", "April", "May", "June", "July", "August", "September", "October", "November", "December"}
     Public TabVar As String = ""
-    Public MuoSi As Boolean = False
-    Public MuoSiCheck As Boolean = False
+    Public TabsReady As Boolean = False
+    Public TabsReadyCheck As Boolean = False
     Public _Region As Integer
     Public _currency As String
     Public field1 As String = ""
@@ -75,7 +75,7 @@ Module Globals
     Public adapter As OleDbDataAdapter
     Public Dataset_Product As New DataSet
     Public Dataset_ITC As New DataSet
-    Public Bhoota As Boolean = True
+    Public PrefSearchOpen As Boolean = True
     Public ObrezaCode() As String = {}
     Public ItemDes As New List(Of String)
     Public tempObrezaCode As New List(Of String)
@@ -97,12 +97,12 @@ Module Globals
     Public _country As String = ""
     Public Value As Double = 0.0
     Public Value2 As Double = 0.0
-    Public radioclick As Integer = 0
+    Public ValueFilterType As Integer = 0
     Public _temp As String = ""
     Public itemCounter As Integer = 0
     Public cType1 As String = ""
-    Public _val As Integer = 1
-    Public _val1 As Integer = 1
+    Public MsgState As Integer = 1
+    Public SummaryState As Integer = 1
     Public dt_data As New DataTable
     Public dt_ss As New DataTable
     Public da_ss As New OleDbDataAdapter
@@ -118,20 +118,19 @@ Module Globals
 
     Public Function Sec2Min(ByVal secs As Integer) As String
         Dim mins As Integer
-        Dim hrs As Integer
+        Dim secsLeft As Integer
         Dim prompt1 As String = ""
 
-        ' Despite its name, hrs holds the leftover seconds here. For example, 125 seconds gives "2
-        ' minutes and 5 seconds."
-        hrs = secs Mod 60
+        ' For example, 125 seconds gives "2 minutes and 5 seconds."
+        secsLeft = secs Mod 60
         mins = secs \ 60
 
-        prompt1 = mins.ToString + " minutes and " + hrs.ToString + " seconds."
+        prompt1 = mins.ToString + " minutes and " + secsLeft.ToString + " seconds."
 
         ' From 60 minutes the whole hours are split off, so 3700 seconds give "1 hours, 1 minutes
         ' and 40 seconds."
         If mins >= 60 Then
-            prompt1 = (mins \ 60).ToString + " hours, " + (mins Mod 60).ToString + " minutes and " + hrs.ToString + " seconds."
+            prompt1 = (mins \ 60).ToString + " hours, " + (mins Mod 60).ToString + " minutes and " + secsLeft.ToString + " seconds."
         End If
         Return prompt1
     End Function
@@ -194,17 +193,16 @@ Module Globals
 
     ''' <summary>
     ''' The list is sorted in place, and duplicates are removed only when they end up next to each
-    ''' other. When MatchCase is True, the comparison ignores case. For example, {"b","a","b"}
-    ''' becomes {"a","b"}.
+    ''' other. For example, {"b","a","b"} becomes {"a","b"}.
     ''' </summary>
-    Public Sub ListRemoveDups(ByVal Source As List(Of String), Optional ByVal MatchCase As Boolean = False)
+    Public Sub ListRemoveDups(ByVal Source As List(Of String), Optional ByVal IgnoreCase As Boolean = False)
         Dim counter As Integer
         Source.Sort()
         counter = Source.Count - 1
         ' Walking from the end means RemoveAt never shifts an index that is still to be visited. A
         ' list with 0 or 1 items is left alone.
         While counter > 0
-            If MatchCase Then
+            If IgnoreCase Then
                 If Source(counter).ToLower = Source(counter - 1).ToLower Then
                     Source.RemoveAt(counter)
                 End If
@@ -274,7 +272,7 @@ Last:
         dadapter.Fill(dtAutoComplete)
         ObrezaCode = (From row In dtAutoComplete Select row.Field(Of String)("Obreza Code")).ToArray
         ' Each call appends, so calling this twice adds every code again.
-        ms.AddRange(ObrezaCode)
+        ITCAutoCompleteSource.AddRange(ObrezaCode)
         connITCHS.Dispose()
         dadapter.Dispose()
         GC.Collect()
@@ -287,8 +285,8 @@ Last:
         Dim dtAutoComplete As New DataTable
         dadapter.Fill(dtAutoComplete)
         For Each rw In dtAutoComplete.Rows
-            ' Each call appends descriptions to ms2 without clearing it first.
-            ms2.Add(rw("ItemDescription").ToString)
+            ' Each call appends descriptions to ItemAutoCompleteSource without clearing it first.
+            ItemAutoCompleteSource.Add(rw("ItemDescription").ToString)
         Next
         ItemDes.Sort()
         connITCHS.Dispose()
@@ -300,29 +298,27 @@ Last:
 
     Public Sub DoesNotContains(ByVal datagrid As DataGridView, ByVal dtmain1 As DataTable)
         If Product_Filter <> "" Then
-            dtMain_TEMP = New DataTable
             dtMain_TEMP = dtmain1.Copy()
             Dim _Filter() As String
-            _Filter = {}
             Dim ProductList As New List(Of Boolean)
             Dim x1 As Integer
             Dim char1() As Char = {",", " "}
             Dim y1 As Integer
             ' Words are split on commas and spaces, with empty pieces dropped. A filter made only
             ' of separators removes nothing.
-            _Filter = Product_Filter.ToString().Split(char1, StringSplitOptions.RemoveEmptyEntries)
+            _Filter = Product_Filter.Split(char1, StringSplitOptions.RemoveEmptyEntries)
             Dim field As String = type & "ed Product Description"
-            Dim principle_string As String = ""
+            Dim description As String = ""
 
             ' Values are read from the copy because reading a Deleted row in dtmain1 throws.
             ' Indices stay aligned only while Delete marks rows instead of removing them. That
             ' holds for Unchanged rows, such as those after Fill, and stops at AcceptChanges.
             For x1 = 0 To dtMain_TEMP.Rows.Count - 1
                 ' A DBNull description reads as "", which holds none of the words.
-                principle_string = dtMain_TEMP(x1)(field).ToString
+                description = dtMain_TEMP(x1)(field).ToString
                 ProductList.Clear()
                 For y1 = 0 To _Filter.Count() - 1
-                    If Not principle_string.ToLower().Contains(_Filter(y1).ToLower()) Then
+                    If Not description.ToLower().Contains(_Filter(y1).ToLower()) Then
                         ProductList.Add(True)
                     Else
                         ProductList.Add(False)
@@ -347,23 +343,21 @@ Last:
 
     Public Sub DoesContains(ByVal datagrid As DataGridView, ByVal dtmain1 As DataTable)
         If Product_Filter <> "" Then
-            dtMain_TEMP = New DataTable
             dtMain_TEMP = dtmain1.Copy()
             Dim _Filter() As String
-            _Filter = {}
             Dim ProductList As New List(Of Boolean)
             Dim x1 As Integer
             Dim char1() As Char = {",", " "}
             Dim y1 As Integer
-            _Filter = Product_Filter.ToString().Split(char1, StringSplitOptions.RemoveEmptyEntries)
+            _Filter = Product_Filter.Split(char1, StringSplitOptions.RemoveEmptyEntries)
             Dim field As String = type & "ed Product Description"
-            Dim principle_string As String = ""
+            Dim description As String = ""
 
             For x1 = 0 To dtMain_TEMP.Rows.Count - 1
-                principle_string = dtMain_TEMP(x1)(field).ToString
+                description = dtMain_TEMP(x1)(field).ToString
                 ProductList.Clear()
                 For y1 = 0 To _Filter.Count() - 1
-                    If principle_string.ToLower().Contains(_Filter(y1).ToLower()) Then
+                    If description.ToLower().Contains(_Filter(y1).ToLower()) Then
                         ProductList.Add(True)
                     Else
                         ProductList.Add(False)

@@ -153,7 +153,7 @@ Partial Public Class Obreza
                     fnw.dgv1.DataSource = dtMain
                     fnw.dgv1.Refresh()
                 Else
-                    MuoSi = False
+                    TabsReady = False
                     TabCheck("", "")
                     FlowLayoutPanel2.Visible = True
                     DataGridView1.BringToFront()

@@ -122,8 +122,8 @@ Partial Public Class Obreza
         Next
         ' This runs once, after every pair has been tried, including the ones that failed.
         DeleteExcelSheet(DefaultExcelPath)
-        ' When _val is 1 or a pair failed the success dialog is not shown.
-        If _val <> 1 And Not failed Then
+        ' When MsgState is 1 or a pair failed the success dialog is not shown.
+        If MsgState <> 1 And Not failed Then
             Dim savedlg As New Dialog1
             savedlg.LinkLabel1.Visible = True
             savedlg._message = "File Has Been Saved Successfully" + System.Environment.NewLine + System.Environment.NewLine + "To View Default Excel Folder " + System.Environment.NewLine + " Click on Views Menu, then Excel Data" + System.Environment.NewLine + System.Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + System.Environment.NewLine + "You Will Find The Excel File There"
@@ -358,8 +358,8 @@ Partial Public Class Obreza
 
     Private Sub ITCHSCodeViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ITCHSCodeViewToolStripMenuItem.Click
         tabreset()
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         field1 = "ItemNo"
         field2 = ""
         Dim date1 As DateTime
@@ -376,8 +376,8 @@ Partial Public Class Obreza
 
     Private Sub ChapterViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChapterViewToolStripMenuItem.Click
         tabreset()
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         field1 = "ItemNo"
         field2 = ""
         Dim date1 As DateTime
@@ -449,7 +449,7 @@ Partial Public Class Obreza
         TabControl1.SelectedTab.Controls.Add(DataGridView1)
         TabControl1.Visible = True
         If TabControl1.TabPages.Count > 0 Then
-            MuoSi = True
+            TabsReady = True
         End If
         date2 = Date.Now
         secondsDiff = DateDiff(DateInterval.Second, date1, date2)
@@ -494,7 +494,7 @@ Partial Public Class Obreza
     ''' not the form member. field2 still refers to the member.
     ''' </summary>
     Public Sub Chapter(ByVal Field1 As String)
-        MuoSi = False
+        TabsReady = False
         TabControl1.TabPages.Clear()
         TabControl2.TabPages.Clear()
         If field2 = "" Then
@@ -554,7 +554,7 @@ Partial Public Class Obreza
             TabControl1.SelectedTab.Controls.Add(DataGridView1)
             TabControl1.Visible = True
             If TabControl1.TabPages.Count > 0 Then
-                MuoSi = True
+                TabsReady = True
             End If
         End If
     End Sub

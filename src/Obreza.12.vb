@@ -65,8 +65,8 @@ Partial Public Class Obreza
             fnw.dgv1.Refresh()
             Exit Sub
         End If
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         DataGridView1.Dock = DockStyle.Fill
         ' The grid moves into Panel2 before the tab pages are cleared, so it stays on the form
         ' even if it sat on one of those pages.
@@ -126,8 +126,8 @@ Partial Public Class Obreza
             fnw.dgv1.Refresh()
             Exit Sub
         End If
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         DataGridView1.Dock = DockStyle.Fill
         SplitContainer1.Panel2.Controls.Add(DataGridView1)
         TabControl1.TabPages.Clear()
@@ -182,8 +182,8 @@ Partial Public Class Obreza
             fnw.dgv1.Refresh()
             Exit Sub
         End If
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         DataGridView1.Dock = DockStyle.Fill
         SplitContainer1.Panel2.Controls.Add(DataGridView1)
         TabControl1.TabPages.Clear()
@@ -237,8 +237,8 @@ Partial Public Class Obreza
             fnw.dgv1.Refresh()
             Exit Sub
         End If
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         DataGridView1.Dock = DockStyle.Fill
         SplitContainer1.Panel2.Controls.Add(DataGridView1)
         TabControl1.TabPages.Clear()
@@ -292,8 +292,8 @@ Partial Public Class Obreza
             fnw.dgv1.Refresh()
             Exit Sub
         End If
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         DataGridView1.Dock = DockStyle.Fill
         SplitContainer1.Panel2.Controls.Add(DataGridView1)
         TabControl1.TabPages.Clear()
@@ -346,8 +346,8 @@ Partial Public Class Obreza
             fnw.dgv1.Refresh()
             Exit Sub
         End If
-        MuoSi = False
-        MuoSiCheck = False
+        TabsReady = False
+        TabsReadyCheck = False
         DataGridView1.Dock = DockStyle.Fill
         SplitContainer1.Panel2.Controls.Add(DataGridView1)
         TabControl1.TabPages.Clear()

@@ -437,16 +437,16 @@ Partial Public Class Obreza
                 ' 1 means below Value, 2 above Value, 3 between Value and Value2 with both ends
                 ' inclusive. Example: 3 with 1000 and 5000 gives "( [Value(INR)] between 1000 and
                 ' 5000)". The " or " is added only so the common trim below applies.
-                If Globals.radioclick = 1 Then
+                If Globals.ValueFilterType = 1 Then
 
 
                     SearchQuery = SearchQuery + " [Value(INR)] < " & Globals.Value & " or "
 
-                ElseIf Globals.radioclick = 2 Then
+                ElseIf Globals.ValueFilterType = 2 Then
 
                     SearchQuery = SearchQuery + " [Value(INR)] > " & Globals.Value & " or "
 
-                ElseIf Globals.radioclick = 3 Then
+                ElseIf Globals.ValueFilterType = 3 Then
 
                     SearchQuery = SearchQuery + " [Value(INR)] between " & Globals.Value & " and " & Globals.Value2 & " or "
 
@@ -586,7 +586,7 @@ Partial Public Class Obreza
                     Low_ID = 1
                     High_ID = Rows
 
-                    MuoSi = False
+                    TabsReady = False
 
                     If CountryVsPortToolStripMenuItem.Checked Then
 
@@ -657,10 +657,10 @@ Partial Public Class Obreza
 
                 Globals.i = 0
 
-                ' When _val1 is not 0, Panel2MinSize takes all remaining height so Panel1 stays at
+                ' When SummaryState is not 0, Panel2MinSize takes all remaining height so Panel1 stays at
                 ' exactly 125 px. For example, height 600 and splitter width 4 give Panel2MinSize
                 ' 471.
-                If Globals._val1 = 0 Then
+                If Globals.SummaryState = 0 Then
 
                     Summary_Populate1()
 

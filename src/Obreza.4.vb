@@ -237,7 +237,7 @@ Partial Public Class Obreza
                             range = SheetToFill.Range("A6", arr(indexOfCalNames))
                             SheetToFill.Paste(range)
                             xlWorksheets.SaveAs(SaveFileDialog1.FileName)
-                            If (_val <> 1) Then
+                            If (MsgState <> 1) Then
                                 Dim savedDialog As Dialog1 = New Dialog1()
                                 savedDialog.LinkLabel1.Visible = True
                                 savedDialog._message = "File Has Been Saved Successfully" + System.Environment.NewLine + System.Environment.NewLine + "To View Default Excel Folder " + System.Environment.NewLine + " Click on Views Menu, then Excel Data" + System.Environment.NewLine + System.Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + System.Environment.NewLine + "You Will Find The Excel File There"
@@ -247,7 +247,7 @@ Partial Public Class Obreza
                             range = SheetToFill.Range("A6", arr(indexOfCalNames))
                             SheetToFill.Paste(range)
                             xlWorksheets.SaveAs(SaveFileDialog1.FileName)
-                            If (_val <> 1) Then
+                            If (MsgState <> 1) Then
                                 Dim savedDialog As Dialog1 = New Dialog1()
                                 savedDialog.LinkLabel1.Visible = True
                                 savedDialog._message = "File Has Been Saved Successfully" + System.Environment.NewLine + System.Environment.NewLine + "To View Default Excel Folder " + System.Environment.NewLine + " Click on Views Menu, then Excel Data" + System.Environment.NewLine + System.Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + System.Environment.NewLine + "You Will Find The Excel File There"
@@ -267,7 +267,7 @@ Partial Public Class Obreza
                     range = SheetToFill.Range("A6", arr(indexOfCalNames))
                     SheetToFill.Paste(range)
                     xlWorksheets.SaveAs(DefaultExcelPath)
-                    If (_val <> 1) Then
+                    If (MsgState <> 1) Then
                         Dim savedDialog As Dialog1 = New Dialog1()
                         savedDialog.LinkLabel1.Visible = True
                         savedDialog._message = "File Has Been Saved Successfully" + System.Environment.NewLine + System.Environment.NewLine + "To View Default Excel Folder " + System.Environment.NewLine + " Click on Views Menu, then Excel Data" + System.Environment.NewLine + System.Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + System.Environment.NewLine + "You Will Find The Excel File There"
@@ -358,7 +358,7 @@ Partial Public Class Obreza
         Next
         ' Runs after every value has been tried; success is shown only if none failed.
         DeleteExcelSheet(DefaultExcelPath)
-        If (_val <> 1) And Not failed Then
+        If (MsgState <> 1) And Not failed Then
             Dim savedDialog As Dialog1 = New Dialog1()
             savedDialog.LinkLabel1.Visible = True
             savedDialog._message = "File Has Been Saved Successfully" + System.Environment.NewLine + System.Environment.NewLine + "To View Default Excel Folder " + System.Environment.NewLine + " Click on Views Menu, then Excel Data" + System.Environment.NewLine + System.Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + System.Environment.NewLine + "You Will Find The Excel File There"

@@ -159,7 +159,7 @@ Partial Public Class Obreza
                             ' In this branch DeleteExcelSheet runs only when every quarter sheet
                             ' succeeded. The data-sheet branch runs it in Finally instead.
                             DeleteExcelSheet(DefaultExcelPath)
-                            If _val <> 1 Then
+                            If MsgState <> 1 Then
                                 Dim d As New Dialog1
                                 d.LinkLabel1.Visible = True
                                 d._message = "File Has Been Saved Successfully" + Environment.NewLine + Environment.NewLine + "To View Default Excel Folder " + Environment.NewLine + " Click on Views Menu, then Excel Data" + Environment.NewLine + Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + Environment.NewLine + "You Will Find The Excel File There"
@@ -190,7 +190,7 @@ Partial Public Class Obreza
                             searchData.Open()
                             command1.ExecuteNonQuery()
                             searchData.Close()
-                            If _val <> 1 Then
+                            If MsgState <> 1 Then
                                 Dim d As New Dialog1
                                 d.LinkLabel1.Visible = True
                                 d._message = "File Has Been Saved Successfully" + Environment.NewLine + Environment.NewLine + "To View Default Excel Folder " + Environment.NewLine + " Click on Views Menu, then Excel Data" + Environment.NewLine + Environment.NewLine + "If The File Has Been Saved in a folder of your Choice :" + Environment.NewLine + "You Will Find The Excel File There"

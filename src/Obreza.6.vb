@@ -144,13 +144,13 @@ Partial Public Class Obreza
         connObreza = New OleDbConnection(obrezaConstring)
         dadapter = New OleDbDataAdapter("SELECT [msgState] FROM [AppSettings]", connObreza)
         dadapter.Fill(dt)
-        ' Only the last row decides _val, because each row overwrites it. An empty table leaves
-        ' _val unchanged.
+        ' Only the last row decides MsgState, because each row overwrites it. An empty table leaves
+        ' MsgState unchanged.
         For Each row As DataRow In dt.Rows
             If row("msgState").ToString = "1" Then
-                _val = 1
+                MsgState = 1
             Else
-                _val = 0
+                MsgState = 0
             End If
         Next
 
@@ -158,13 +158,13 @@ Partial Public Class Obreza
         connObreza = New OleDbConnection(obrezaConstring)
         dadapter = New OleDbDataAdapter("SELECT [SummaryState] FROM [SummarySettings]", connObreza)
         dadapter.Fill(dt)
-        ' Only the last row decides _val1, because each row overwrites it. An empty table leaves
-        ' _val1 unchanged.
+        ' Only the last row decides SummaryState, because each row overwrites it. An empty table leaves
+        ' SummaryState unchanged.
         For Each row As DataRow In dt.Rows
             If row("SummaryState").ToString = "1" Then
-                _val1 = 1
+                SummaryState = 1
             Else
-                _val1 = 0
+                SummaryState = 0
             End If
         Next
 
@@ -178,7 +178,7 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub bgwITCAuto_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgwITCAuto.RunWorkerCompleted
-        TextBox1.AutoCompleteCustomSource = ms
+        TextBox1.AutoCompleteCustomSource = ITCAutoCompleteSource
         TextBox1.AutoCompleteSource = AutoCompleteSource.CustomSource
         TextBox1.AutoCompleteMode = AutoCompleteMode.SuggestAppend
     End Sub
@@ -188,7 +188,7 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub bgw_autocomplete_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgw_autocomplete.RunWorkerCompleted
-        TextBox2.AutoCompleteCustomSource = ms2
+        TextBox2.AutoCompleteCustomSource = ItemAutoCompleteSource
         TextBox2.AutoCompleteSource = AutoCompleteSource.CustomSource
         TextBox2.AutoCompleteMode = AutoCompleteMode.SuggestAppend
     End Sub

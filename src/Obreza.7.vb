@@ -195,8 +195,8 @@ Partial Public Class Obreza
                         ' too.
                         DeleteExcelSheet(Globals.DefaultExcelPath)
 
-                        ' The success dialog is skipped only when Globals._val is 1.
-                        If Globals._val <> 1 Then
+                        ' The success dialog is skipped only when Globals.MsgState is 1.
+                        If Globals.MsgState <> 1 Then
                             Dim dialog As New Dialog1
 
                             dialog.LinkLabel1.Visible = True
@@ -239,7 +239,7 @@ Partial Public Class Obreza
                         Globals.command1.ExecuteNonQuery()
                         Globals.searchData.Close()
 
-                        If Globals._val <> 1 Then
+                        If Globals.MsgState <> 1 Then
                             Dim dialog As New Dialog1
 
                             dialog.LinkLabel1.Visible = True

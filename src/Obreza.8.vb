@@ -196,13 +196,13 @@ Partial Public Class Obreza
             Exit Sub
         End If
         ' Only the Yes path below writes to SavedQuery. After the advanced dialog, this method
-        ' continues only while Bhoota is True, and it inserts nothing itself.
+        ' continues only while PrefSearchOpen is True, and it inserts nothing itself.
         If q = DialogResult.No Then
 
             Dim obj As New frmPrefSearch
             obj.ShowDialog()
 
-            If Bhoota = False Then
+            If PrefSearchOpen = False Then
                 Exit Sub
             End If
         End If
@@ -477,9 +477,9 @@ Partial Public Class Obreza
         DataGridView1.Dock = DockStyle.Fill
         TabControl2.SelectedTab.Controls.Add(DataGridView1)
         TabControl2.Visible = True
-        ' MuoSi is set only after both the year and quarter tab levels have pages.
+        ' TabsReady is set only after both the year and quarter tab levels have pages.
         If ((TabControl1.TabPages.Count > 0) And (TabControl2.TabPages.Count > 0)) Then
-            MuoSi = True
+            TabsReady = True
         End If
     End Sub
 

@@ -11,8 +11,8 @@ Partial Public Class Obreza
         Dim _prefSearch As New frmPrefSearch
         _prefSearch.ShowDialog()
 
-        ' Bhoota is checked after the dialog closes. When True, the grid keeps its current data.
-        If Bhoota = True Then
+        ' PrefSearchOpen is checked after the dialog closes. When True, the grid keeps its current data.
+        If PrefSearchOpen = True Then
             Exit Sub
         End If
         Try
@@ -56,12 +56,12 @@ Partial Public Class Obreza
         ' Value and Value2 both being 0 means no value filter is set, so the clear button is
         ' hidden.
         If Value <> 0 Or Value2 <> 0 Then
-            ' A radioclick value outside 1 to 3 leaves Label13 unchanged.
-            If radioclick = 1 Then
+            ' A ValueFilterType value outside 1 to 3 leaves Label13 unchanged.
+            If ValueFilterType = 1 Then
                 Me.Label13.Text = "Value Less than Rs. " & Value.ToString
-            ElseIf radioclick = 2 Then
+            ElseIf ValueFilterType = 2 Then
                 Me.Label13.Text = "Value Greater than " & Value.ToString
-            ElseIf radioclick = 3 Then
+            ElseIf ValueFilterType = 3 Then
                 Me.Label13.Text = "Value Between Rs. " & Value.ToString & " and Rs. " & Value2.ToString
             End If
             Me.Button13.Visible = True
@@ -251,10 +251,10 @@ Partial Public Class Obreza
             curr1tab = TabControl1.SelectedIndex
         End If
 
-        ' MuoSi is False while TabCheck is adding tabs and setting SelectedIndex. That keeps this
+        ' TabsReady is False while TabCheck is adding tabs and setting SelectedIndex. That keeps this
         ' handler from running queries against half-built tab sets. It becomes True only once the
         ' tabs exist.
-        If MuoSi = True Then
+        If TabsReady = True Then
             curr1tab = TabControl1.SelectedIndex
             searchData = New OleDbConnection(searchConstring)
             Dim df As String = ""
@@ -352,7 +352,7 @@ Partial Public Class Obreza
         Dim bldListing As New List(Of String)
         ' Suppresses TabControl1_SelectedIndexChanged until the new tabs and the first grid are in
         ' place.
-        MuoSi = False
+        TabsReady = False
 
         TabControl1.TabPages.Clear()
         TabControl2.TabPages.Clear()
@@ -413,7 +413,7 @@ Partial Public Class Obreza
             TabControl1.Visible = True
 
             If TabControl1.TabPages.Count > 0 Then
-                MuoSi = True
+                TabsReady = True
             End If
 
 
@@ -491,7 +491,7 @@ Partial Public Class Obreza
             TabControl2.Visible = True
 
             If TabControl1.TabPages.Count > 0 And TabControl2.TabPages.Count > 0 Then
-                MuoSi = True
+                TabsReady = True
             End If
 
         Else
@@ -601,7 +601,7 @@ Partial Public Class Obreza
     ''' under field1 = outer tab.
     ''' </summary>
     Private Sub TabControl2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl2.SelectedIndexChanged
-        If MuoSi = False Or TabControl2.SelectedIndex < 0 Or TabControl1.SelectedIndex < 0 Then Exit Sub
+        If TabsReady = False Or TabControl2.SelectedIndex < 0 Or TabControl1.SelectedIndex < 0 Then Exit Sub
         If QuarterlyViewToolStripMenuItem1.Checked Then
             Quarterly(syear.Text, eyear.Text, TabControl2.SelectedIndex + 1, False)
         ElseIf field1 <> "" And field2 <> "" Then

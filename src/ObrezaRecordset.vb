@@ -71,7 +71,6 @@ Public Class ObrezaRecordset
             dadapter.MissingSchemaAction = MissingSchemaAction.AddWithKey
             dadapter.MissingMappingAction = MissingMappingAction.Passthrough
             dset = New DataSet
-            dtable = New DataTable
             dtable = dset.Tables.Add("Table")
             dadapter.Fill(dset, "Table")
             operation_finished = True
@@ -401,22 +400,18 @@ Public Class ObrezaRecordset
     Public Sub Filter(ByVal fltStr As String)
         Dim dv As DataView
         If Filtered Then
-            dtable = Nothing
             dtable = fdTable
         End If
         If fltStr = "" Then
             Filtered = False
         Else
-            fdTable = Nothing
             fdTable = dtable
             dv = fdTable.DefaultView
             ' CurrentRows leaves out rows marked deleted.
             dv.RowStateFilter = DataViewRowState.CurrentRows
             dv.RowFilter = fltStr
             fdRows = (From v As DataRowView In dv Select v.Row).ToArray()
-            dtable = Nothing
             dtable = dv.ToTable
-            dv = Nothing
             Filtered = True
         End If
         MoveFirst()

@@ -35,15 +35,15 @@ Public Class frmOptions
         Dim myconn As New OleDbConnection(ConString)
 
         ' A value of 1 means the file-saved message is turned off. After any change made here,
-        ' Globals._val matches the stored msgState.
+        ' Globals.MsgState matches the stored msgState.
         If CheckBox1.Checked = True Then
-            Globals._val = 1
+            Globals.MsgState = 1
         Else
-            Globals._val = 0
+            Globals.MsgState = 0
         End If
 
         ' There is no WHERE clause, so every AppSettings row gets the same msgState.
-        command1.CommandText = "UPDATE AppSettings SET [msgState] = " & Globals._val.ToString()
+        command1.CommandText = "UPDATE AppSettings SET [msgState] = " & Globals.MsgState.ToString()
         command1.Connection = myconn
         myconn.Open()
         command1.ExecuteNonQuery()
@@ -67,7 +67,7 @@ Public Class frmOptions
         ' Read is called before HasRows, so only the first AppSettings row is used. A DBNull there
         ' fails the implicit conversion to Integer. Values other than 0 and 1 leave the box
         ' unchecked. Setting Checked fires CheckBox1_CheckedChanged, which writes the value back
-        ' and sets Globals._val, but only when the state actually changes.
+        ' and sets Globals.MsgState, but only when the state actually changes.
         If aReader.HasRows Then
             val = aReader(0)
             If val = 0 Then
@@ -447,14 +447,14 @@ Public Class frmOptions
         Dim myconn As New OleDbConnection(ConString)
 
         If CheckBox2.Checked = True Then
-            Globals._val1 = 1
+            Globals.SummaryState = 1
         Else
-            Globals._val1 = 0
+            Globals.SummaryState = 0
         End If
 
         ' There is no WHERE clause, so every SummarySettings row gets this SummaryState.
-        ' Globals._val1 matches it after the write.
-        command1.CommandText = "UPDATE SummarySettings SET [SummaryState] = " & Globals._val1.ToString()
+        ' Globals.SummaryState matches it after the write.
+        command1.CommandText = "UPDATE SummarySettings SET [SummaryState] = " & Globals.SummaryState.ToString()
         command1.Connection = myconn
         myconn.Open()
         command1.ExecuteNonQuery()

@@ -48,8 +48,8 @@ Public Class frmPrefSearch
         ComboBox4.SelectedIndex = 0
         ComboBox1.SelectedIndex = 0
         ComboBox2.SelectedIndex = 0
-        ' Bhoota is True while this form is open and is cleared in FormClosed.
-        Bhoota = True
+        ' PrefSearchOpen is True while this form is open and is cleared in FormClosed.
+        PrefSearchOpen = True
 
         ' 666 is the collapsed width. Save and Update test Width <= 666 to tell whether the
         ' options panel is shown.
@@ -864,9 +864,9 @@ Public Class frmPrefSearch
     End Sub
 
     ''' <summary>
-    ''' Pairs with the Bhoota = True set in Load.
+    ''' Pairs with the PrefSearchOpen = True set in Load.
     ''' </summary>
     Private Sub frmPrefSearch_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
-        Bhoota = False
+        PrefSearchOpen = False
     End Sub
 End Class

@@ -114,13 +114,13 @@ Public Class ExcelTests
                          UI.Answer("No", "Yes")
                          Try
                              UI.Run(Sub()
-                                        Globals._val = 0
+                                        Globals.MsgState = 0
                                         view().PerformClick()
                                         Main.Button2.PerformClick()
                                         view().PerformClick()
                                     End Sub)
                          Finally
-                             Globals._val = 1
+                             Globals.MsgState = 1
                          End Try
                          Assert.Equal(expected.OrderBy(Function(x) x), Sheets().OrderBy(Function(x) x))
                      End Sub
@@ -145,13 +145,13 @@ Public Class ExcelTests
         UI.Answer("Yes")
         Try
             UI.Run(Sub()
-                       Globals._val = 0
+                       Globals.MsgState = 0
                        Main.MonthlyViewToolStripMenuItem.PerformClick()
                        Main.ExportAllDataToolStripMenuItem.PerformClick()
                        Main.MonthlyViewToolStripMenuItem.PerformClick()
                    End Sub)
         Finally
-            Globals._val = 1
+            Globals.MsgState = 1
         End Try
         Assert.Equal({"December=United States;Japan"}, Sheets())
         Assert.Contains(Shown, Function(s) s.Contains("File Has Been Saved Successfully"))
