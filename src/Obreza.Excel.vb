@@ -75,7 +75,7 @@ Partial Public Class Obreza
         If (tblrow(0)("Year").ToString = "0") Then
             DataGridView1.Columns("Year").Visible = False
         End If
-        ' RadioButton2 is the import mode, the same mapping openExcelApplication uses for
+        ' RadioButton2 is the import mode, the same mapping ExportSelectedCells uses for
         ' "Import". Only import data has duty columns that can be hidden.
         If RadioButton2.Checked Then
             ' VB's And evaluates both sides, so the settings row must have a DIP, TD, TVWD or RWD
@@ -118,12 +118,12 @@ Partial Public Class Obreza
     ''' into a copy of Template2.xlsx and saves it as .xlsx. Any error inside the Try is swallowed,
     ''' so a failure saves nothing and reports nothing.
     ''' </summary>
-    Private Sub openExcelApplication()
+    Private Sub ExportSelectedCells()
         ' End cells of the header row 6, from A6 to AY6 at indices 0 to 50.
         Dim arr() As String = {"A6", "B6", "C6", "D6", "E6", "F6", "G6", "H6", "I6", "J6", "K6", "L6", "M6", "N6", "O6", "P6", "Q6", "R6", "S6", "T6", "U6", "V6", "W6", "X6", "Y6", "Z6", "AA6", "AB6", "AC6", "AD6", "AE6", "AF6", "AG6", "AH6", "AI6", "AJ6", "AK6", "AL6", "AM6", "AN6", "AO6", "AP6", "AQ6", "AR6", "AS6", "AT6", "AU6", "AV6", "AW6", "AX6", "AY6"}
         ' Used as an index into arr. The grid may have at most 50 columns. With 5 columns the
         ' paste range is A6:F6.
-        Dim indexOfCalNames As Integer = DataGridView1.ColumnCount
+        Dim lastCellIndex As Integer = DataGridView1.ColumnCount
         Dim filename As String = ""
         ' For example, TextBox1 "tea", months Jan to Mar and both years Y give "tea-Jan_Mar-Y-Im"
         ' for an import.
@@ -206,8 +206,8 @@ Partial Public Class Obreza
         End If
         Try
             Dim ExcelPath As String = Application.StartupPath & "\Template2.xlsx"
-            Dim xlWorksheets As Excel.Workbook = xls.Workbooks.Add(ExcelPath)
-            Dim SheetToFill As Excel.Worksheet = xlWorksheets.Worksheets.Item(1)
+            Dim xlWorkbook As Excel.Workbook = xls.Workbooks.Add(ExcelPath)
+            Dim SheetToFill As Excel.Worksheet = xlWorkbook.Worksheets.Item(1)
             ' Excel rejects sheet names longer than 31 characters or with forbidden characters.
             ' The Catch shows the error.
             SheetToFill.Name = sheetname
@@ -234,9 +234,9 @@ Partial Public Class Obreza
                             System.IO.File.Delete(SaveFileDialog1.FileName)
                             ' Worksheet.Paste pastes whatever the clipboard holds, so the grid
                             ' data must already be copied there.
-                            range = SheetToFill.Range("A6", arr(indexOfCalNames))
+                            range = SheetToFill.Range("A6", arr(lastCellIndex))
                             SheetToFill.Paste(range)
-                            xlWorksheets.SaveAs(SaveFileDialog1.FileName)
+                            xlWorkbook.SaveAs(SaveFileDialog1.FileName)
                             If (MsgState <> 1) Then
                                 Dim savedDialog As Dialog1 = New Dialog1()
                                 savedDialog.LinkLabel1.Visible = True
@@ -244,9 +244,9 @@ Partial Public Class Obreza
                                 savedDialog.ShowDialog()
                             End If
                         Else
-                            range = SheetToFill.Range("A6", arr(indexOfCalNames))
+                            range = SheetToFill.Range("A6", arr(lastCellIndex))
                             SheetToFill.Paste(range)
-                            xlWorksheets.SaveAs(SaveFileDialog1.FileName)
+                            xlWorkbook.SaveAs(SaveFileDialog1.FileName)
                             If (MsgState <> 1) Then
                                 Dim savedDialog As Dialog1 = New Dialog1()
                                 savedDialog.LinkLabel1.Visible = True
@@ -258,15 +258,15 @@ Partial Public Class Obreza
                 ElseIf (dbox = Windows.Forms.DialogResult.No) Then
                     ' Answering No overwrites the existing file with no further prompt.
                     System.IO.File.Delete(DefaultExcelPath)
-                    range = SheetToFill.Range("A6", arr(indexOfCalNames))
+                    range = SheetToFill.Range("A6", arr(lastCellIndex))
                     SheetToFill.Paste(range)
-                    xlWorksheets.SaveAs(DefaultExcelPath)
+                    xlWorkbook.SaveAs(DefaultExcelPath)
                 End If
             Else
                 If (File.Exists(DefaultExcelPath) = False) Then
-                    range = SheetToFill.Range("A6", arr(indexOfCalNames))
+                    range = SheetToFill.Range("A6", arr(lastCellIndex))
                     SheetToFill.Paste(range)
-                    xlWorksheets.SaveAs(DefaultExcelPath)
+                    xlWorkbook.SaveAs(DefaultExcelPath)
                     If (MsgState <> 1) Then
                         Dim savedDialog As Dialog1 = New Dialog1()
                         savedDialog.LinkLabel1.Visible = True
@@ -305,11 +305,11 @@ Partial Public Class Obreza
     End Sub
 
     ''' <summary>
-    ''' Writes one sheet per entry in distinct_teams into the workbook at DefaultExcelPath. Each
+    ''' Writes one sheet per entry in distinctValues into the workbook at DefaultExcelPath. Each
     ''' sheet holds the [Search] rows whose field matches that entry.
     ''' </summary>
     Public Sub exportToExcel(ByVal field As String)
-        Dim distinct_teams As New List(Of String)
+        Dim distinctValues As New List(Of String)
 
         Using cn = New System.Data.OleDb.OleDbConnection(searchConstring)
             ' Doubling "]" keeps a field name that contains "]" inside the bracketed identifier.
@@ -317,7 +317,7 @@ Partial Public Class Obreza
                 Using ds = New DataTable
                     da.Fill(ds)
                     For Each row As DataRow In ds.Rows
-                        distinct_teams.Add(row(0).ToString)
+                        distinctValues.Add(row(0).ToString)
                     Next
                 End Using
             End Using
@@ -327,7 +327,7 @@ Partial Public Class Obreza
 
         Dim i As Integer
         Dim failed As Boolean = False
-        For i = 0 To distinct_teams.Count - 1
+        For i = 0 To distinctValues.Count - 1
 
             ' Each value gets a new connection, so a failed value does not stop the rest.
             searchData = New OleDbConnection(searchConstring)
@@ -335,9 +335,9 @@ Partial Public Class Obreza
                 searchData = New OleDbConnection(searchConstring)
                 ' SELECT INTO with an "Excel 12.0 XML" target makes the provider create a sheet
                 ' named after the value. The column list comes from query.
-                command1 = New OleDbCommand("SELECT " + query + " INTO [Excel 12.0 XML;DATABASE=" + DefaultExcelPath + ";HDR=Yes;].[" + distinct_teams(i).ToString + "] from [Search] where [" + Replace(field, "]", "]]") + "] like ?", searchData)
+                command1 = New OleDbCommand("SELECT " + query + " INTO [Excel 12.0 XML;DATABASE=" + DefaultExcelPath + ";HDR=Yes;].[" + distinctValues(i).ToString + "] from [Search] where [" + Replace(field, "]", "]]") + "] like ?", searchData)
                 ' The match is the whole value, so each sheet holds that value's rows only.
-                command1.Parameters.AddWithValue("?", distinct_teams(i))
+                command1.Parameters.AddWithValue("?", distinctValues(i))
 
                 searchData.Open()
                 command1.ExecuteNonQuery()

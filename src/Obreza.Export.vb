@@ -256,7 +256,7 @@ Partial Public Class Obreza
     ''' <summary>
     ''' The region list is loaded from the cRegion table.
     ''' </summary>
-    Private Sub ERegion()
+    Private Sub LoadRegions()
         Using obrezaCon As New System.Data.OleDb.OleDbConnection(obrezaConstring)
             Using RegionAdapter As New System.Data.OleDb.OleDbDataAdapter("SELECT DISTINCT [iRegionID],[RegionName] FROM [cRegion] order by [iRegionID] asc;", obrezaCon)
                 ' Fill appends to dtRegion, so calling this twice leaves duplicate rows and a
@@ -272,7 +272,7 @@ Partial Public Class Obreza
     ''' <summary>
     ''' The country list is loaded from the Country_Port_List table.
     ''' </summary>
-    Private Sub country()
+    Private Sub LoadCountries()
         Using obrezaCon As New System.Data.OleDb.OleDbConnection(obrezaConstring)
             Using CountryAdapter As New System.Data.OleDb.OleDbDataAdapter("SELECT DISTINCT [Country] FROM [Country_Port_List] order by [Country] asc;", obrezaCon) ' Select Query to collet only Countries 
                 ' DISTINCT prevents duplicates within one call only. Rows from an earlier Fill
@@ -286,7 +286,7 @@ Partial Public Class Obreza
     ''' <summary>
     ''' The port list is loaded from the Ports table.
     ''' </summary>
-    Private Sub Indianports()
+    Private Sub LoadPorts()
         Using obrezaCon As New System.Data.OleDb.OleDbConnection(obrezaConstring)
             Using IndiaportAdapter As New System.Data.OleDb.OleDbDataAdapter("SELECT DISTINCT [Ports] FROM [Ports] order by [ports] asc;", obrezaCon) ' Select Query to collet only India Ports 
                 ' As with countries, repeated calls append to dtIndiaPort.
@@ -299,7 +299,7 @@ Partial Public Class Obreza
     ''' <summary>
     ''' This loads months into dtMonth, newest SERIALMonth first.
     ''' </summary>
-    Private Sub Months()
+    Private Sub LoadMonths()
         Using obrezaCon As New System.Data.OleDb.OleDbConnection(obrezaConstring)
             Using MonthsAdapter As New System.Data.OleDb.OleDbDataAdapter("SELECT distinct [SERIALMonth],[Month] FROM [MONTH] order by [SERIALMonth] desc;", obrezaCon)
                 MonthsAdapter.Fill(dtMonth)
@@ -310,7 +310,7 @@ Partial Public Class Obreza
     ''' <summary>
     ''' This loads years into dtYear, newest first.
     ''' </summary>
-    Private Sub Year1()
+    Private Sub LoadYears()
         Using obrezaCon As New System.Data.OleDb.OleDbConnection(obrezaConstring)
             Using YearsAdapter As New System.Data.OleDb.OleDbDataAdapter("SELECT distinct [Year] FROM [MONTH] order by [Year] desc;", obrezaCon)
                 YearsAdapter.Fill(dtYear)

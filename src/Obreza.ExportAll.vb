@@ -10,11 +10,11 @@ Partial Public Class Obreza
         End If
         Dim exportStart As DateTime = Date.Now
 
-        Dim srcFolder As String
+        Dim excelFolder As String
 
-        srcFolder = System.Windows.Forms.Application.StartupPath + "\Data in Excel\"
+        excelFolder = System.Windows.Forms.Application.StartupPath + "\Data in Excel\"
 
-        If Not Directory.Exists(srcFolder) Then
+        If Not Directory.Exists(excelFolder) Then
             Directory.CreateDirectory(Application.StartupPath + "\Data In Excel\")
         End If
 
@@ -79,11 +79,11 @@ Partial Public Class Obreza
             Globals.ExcelSheetName = Globals.ExcelSheetName + "-" + ComboBox2.Text
         End If
 
-        Dim PathExists As DialogResult
+        Dim saveToDefault As DialogResult
 
-        PathExists = MessageBox.Show("Do you want to save the Excel data in default folder", "", MessageBoxButtons.YesNo)
+        saveToDefault = MessageBox.Show("Do you want to save the Excel data in default folder", "", MessageBoxButtons.YesNo)
 
-        If PathExists = DialogResult.Yes Then
+        If saveToDefault = DialogResult.Yes Then
 
             Globals.DefaultExcelPath = System.Windows.Forms.Application.StartupPath + "\Data In Excel\" + Globals.ExcelSheetName + ".xlsx"
 
@@ -470,14 +470,14 @@ Partial Public Class Obreza
     Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton1.Click
 
         ' A nonzero value means the panel is shown, so this click collapses it.
-        If _showhide <> 0 Then
+        If _summaryShown <> 0 Then
 
             DataGridView1.Visible = False
 
             SplitContainer2.Panel1Collapsed = True
 
             DataGridView1.Visible = True
-            _showhide = 0
+            _summaryShown = 0
         Else
 
             DataGridView1.Visible = False
@@ -485,7 +485,7 @@ Partial Public Class Obreza
             SplitContainer2.Panel1Collapsed = False
 
             DataGridView1.Visible = True
-            _showhide = 1
+            _summaryShown = 1
         End If
 
 

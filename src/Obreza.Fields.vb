@@ -10,9 +10,9 @@ Partial Public Class Obreza
     Inherits System.Windows.Forms.Form
 
 #Region "Class Level declarations"
-    'Validates whether the form runs for the first time or not.
+    'True while the form's Load handler runs.
 
-    Dim FormLoadCondition As Boolean = False
+    Dim FormLoading As Boolean = False
 
     'The header text  in Report Dialog Box to display the default message
     'to be displayed in the header of the report.
@@ -27,7 +27,7 @@ Partial Public Class Obreza
     Dim AutoCompleteBool As Boolean = False
 
 
-    Dim dt3 As New DataTable
+    Dim dtSearchMonths As New DataTable
 
 #End Region
 #Region "Global variables in Merge Option "
@@ -67,7 +67,7 @@ Partial Public Class Obreza
 
 
     Dim _dbname As New List(Of String), _MissingFilesList As New List(Of String),
-        _showhide As Integer = 1, _yearlist As New List(Of String), _monthlist As New List(Of String)
+        _summaryShown As Integer = 1, _yearlist As New List(Of String), _monthlist As New List(Of String)
 
 #End Region
 
@@ -89,7 +89,7 @@ Partial Public Class Obreza
 
 #Region "Dynamic country Addition"
 
-    Dim mrow As Integer = 0, mcol As Integer = 0
+    Dim printRow As Integer = 0, mcol As Integer = 0
 
 #End Region
 

@@ -8,8 +8,8 @@ Partial Public Class Obreza
     Private WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
 
     Private Sub Obreza_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        ' FormLoadCondition is True only while Load runs and is cleared as its last step.
-        FormLoadCondition = True
+        ' FormLoading is True only while Load runs and is cleared as its last step.
+        FormLoading = True
         ToolStripStatusLabel4.BackColor = Color.Transparent
         ToolStripStatusLabel1.Text = "Ready"
         Threading.Thread.Sleep(10)
@@ -41,11 +41,11 @@ Partial Public Class Obreza
             SplitContainer3.Panel2Collapsed = False
         End If
         FlowLayoutPanel2.Visible = False
-        ERegion()
-        country()
-        Indianports()
-        Months()
-        Year1()
+        LoadRegions()
+        LoadCountries()
+        LoadPorts()
+        LoadMonths()
+        LoadYears()
         ' The label follows whichever direction radio button is checked at load. If neither is
         ' checked, it keeps its designer text.
         If RadioButton1.Checked = True Then
@@ -82,11 +82,11 @@ Partial Public Class Obreza
         ListBox2.Items.AddRange(IndiaPortList.ToArray)
         ListBox1.Items.AddRange(CountryList.ToArray)
         Try
-            Dim target1 As String = Application.StartupPath & "\App_Data\Data"
+            Dim dataFolder As String = Application.StartupPath & "\App_Data\Data"
             ' A missing folder and an empty folder both produce the same message. Any exception is
             ' swallowed, and loading continues either way.
-            If Directory.Exists(target1) = True Then
-                Dim Directory As New IO.DirectoryInfo(target1)
+            If Directory.Exists(dataFolder) = True Then
+                Dim Directory As New IO.DirectoryInfo(dataFolder)
                 If Directory.GetFiles.Length = 0 Then
                     Dim d1 As New Dialog1
                     d1.CheckBox1.Visible = False
@@ -170,7 +170,7 @@ Partial Public Class Obreza
 
         bgwITCAuto.RunWorkerAsync()
         bgw_autocomplete.RunWorkerAsync()
-        FormLoadCondition = False
+        FormLoading = False
     End Sub
 
     Private Sub bgwITCAuto_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwITCAuto.DoWork
@@ -613,7 +613,7 @@ Partial Public Class Obreza
         If ComboBox2.SelectedIndex > 0 Then
             filename = filename & "-" & ComboBox2.Text
         End If
-        openExcelApplication()
+        ExportSelectedCells()
 
         Dim [end] As DateTime = DateTime.Now
         Dim intTotalTime As Long = DateDiff(DateInterval.Second, start, [end])

@@ -215,16 +215,16 @@ Partial Public Class Obreza
             curr = ""
         End If
         If q = DialogResult.Yes Then
-            Dim strc1 As String = TextBox1.Text.ToString
-            Dim strc2 As String = TextBox2.Text.ToString
+            Dim itcCode As String = TextBox1.Text.ToString
+            Dim itemDescription As String = TextBox2.Text.ToString
             Try
                 connObreza = New OleDbConnection(IMSConstring)
                 ' The values bind by position, so they must follow the column order in the Insert.
                 Dim cmd As OleDbCommand = New OleDbCommand("Insert into [SavedQuery](Type,ITCCode,ItemDescription,Mode,[Currency],Country,Port,[Date Modified]) Values(?,?,?,?,?,?,?,?)", connObreza)
                 ' Unset module values are stored as empty strings rather than nulls.
                 cmd.Parameters.AddWithValue("@Type", If(type, ""))
-                cmd.Parameters.AddWithValue("@ITCCode", strc1)
-                cmd.Parameters.AddWithValue("@ItemDescription", strc2)
+                cmd.Parameters.AddWithValue("@ITCCode", itcCode)
+                cmd.Parameters.AddWithValue("@ItemDescription", itemDescription)
                 cmd.Parameters.AddWithValue("@Mode", If(TMode, ""))
                 cmd.Parameters.AddWithValue("@Currency", curr)
                 cmd.Parameters.AddWithValue("@Country", If(_country, ""))
@@ -251,8 +251,8 @@ Partial Public Class Obreza
 
     Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
 
-        ' FormLoadCondition suppresses this handler while the form fills its controls.
-        If FormLoadCondition = True Then
+        ' FormLoading suppresses this handler while the form fills its controls.
+        If FormLoading = True Then
             Exit Sub
         End If
         Dim cmdCon As OleDbCommand = New OleDbCommand
@@ -295,7 +295,7 @@ Partial Public Class Obreza
 
     Private Sub ListBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.SelectedIndexChanged
         ' Same load guard as the region combo.
-        If FormLoadCondition = True Then
+        If FormLoading = True Then
             Exit Sub
         End If
         ' The split array and its count are reset on every selection change and rebuilt only when
@@ -322,7 +322,7 @@ Partial Public Class Obreza
 
 
     Private Sub ListBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.SelectedIndexChanged
-        If FormLoadCondition = True Then
+        If FormLoading = True Then
             Exit Sub
         End If
         Port_Split = New String() {}
@@ -390,10 +390,10 @@ Partial Public Class Obreza
             dtMain.Columns.Clear()
             dtMain.Clear()
         End If
-        If dt3.Rows.Count > 0 Or dt3.Columns.Count > 0 Then
-            dt3.Rows.Clear()
-            dt3.Columns.Clear()
-            dt3.Clear()
+        If dtSearchMonths.Rows.Count > 0 Or dtSearchMonths.Columns.Count > 0 Then
+            dtSearchMonths.Rows.Clear()
+            dtSearchMonths.Columns.Clear()
+            dtSearchMonths.Clear()
         End If
 
 
@@ -427,22 +427,22 @@ Partial Public Class Obreza
     End Sub
 
     ''' <summary>
-    ''' Shows one quarter of one year from [Search]. When check is True it first builds one tab for
-    ''' each year from Syear to Eyear inclusive and puts the quarter tabs under the first. Otherwise
-    ''' it reuses the selected year tab. ticker 1 to 4 picks the quarter.
+    ''' Shows one quarter of one year from [Search]. When addYearTabs is True it first builds one tab for
+    ''' each year from fromYear to toYear inclusive and puts the quarter tabs under the first. Otherwise
+    ''' it reuses the selected year tab. quarter 1 to 4 picks the quarter.
     ''' </summary>
-    Private Sub Quarterly(ByVal Syear As String, ByVal Eyear As String, ByVal ticker As Integer, ByVal check As Boolean)
+    Private Sub Quarterly(ByVal fromYear As String, ByVal toYear As String, ByVal quarter As Integer, ByVal addYearTabs As Boolean)
 
-        Dim str12 As String = ""
+        Dim quarterSql As String = ""
         searchData = New OleDbConnection(searchConstring)
         FlowLayoutPanel2.Visible = False
-        If check = True Then
+        If addYearTabs = True Then
             Dim yr As Integer = 0
             Dim yrEnd As Integer = 0
-            yr = CInt(Syear)
-            yrEnd = CInt(Eyear)
+            yr = CInt(fromYear)
+            yrEnd = CInt(toYear)
             Dim itr As Integer
-            ' When Syear is greater than Eyear, no tabs are added and TabPages(0) below throws.
+            ' When fromYear is greater than toYear, no tabs are added and TabPages(0) below throws.
             For itr = yr To yrEnd
                 TabControl1.TabPages.Add(itr.ToString())
             Next
@@ -456,21 +456,21 @@ Partial Public Class Obreza
             TabControl1.SelectedTab.Controls.Add(TabControl2)
         End If
 
-        If ticker = 1 Then
+        If quarter = 1 Then
             ' Months and years are matched by prefix with LIKE, so "Jan%" also matches "January".
-            ' The year filter is the selected year tab's text. Any ticker outside 1 to 4 leaves
-            ' str12 empty.
-            str12 = "Select " + query + " from [Search] where ([Month] like 'Jan%' or [Month] like 'Feb%' or [Month] like 'Mar%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
-        ElseIf ticker = 2 Then
-            str12 = "Select " + query + " from [Search] where ([Month] like 'Apr%' or [Month] like 'Jun%' or [Month] like 'May%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
-        ElseIf ticker = 3 Then
-            str12 = "Select " + query + " from [Search] where ([Month] like 'Jul%' or [Month] like 'Aug%' or [Month] like 'Sep%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
-        ElseIf ticker = 4 Then
-            str12 = "Select " + query + " from [Search] where ([Month] like 'Oct%' or [Month] like 'Nov%' or [Month] like 'Dec%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
+            ' The year filter is the selected year tab's text. Any quarter outside 1 to 4 leaves
+            ' quarterSql empty.
+            quarterSql = "Select " + query + " from [Search] where ([Month] like 'Jan%' or [Month] like 'Feb%' or [Month] like 'Mar%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
+        ElseIf quarter = 2 Then
+            quarterSql = "Select " + query + " from [Search] where ([Month] like 'Apr%' or [Month] like 'Jun%' or [Month] like 'May%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
+        ElseIf quarter = 3 Then
+            quarterSql = "Select " + query + " from [Search] where ([Month] like 'Jul%' or [Month] like 'Aug%' or [Month] like 'Sep%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
+        ElseIf quarter = 4 Then
+            quarterSql = "Select " + query + " from [Search] where ([Month] like 'Oct%' or [Month] like 'Nov%' or [Month] like 'Dec%') and ([Year] like '" + TabControl1.SelectedTab.Text + "%')"
         End If
         dtMain = New DataTable
         DataGridView1.DataSource = Nothing
-        dadapter = New OleDbDataAdapter(str12, searchData)
+        dadapter = New OleDbDataAdapter(quarterSql, searchData)
         dadapter.Fill(dtMain)
         DataGridView1.DataSource = dtMain
 
@@ -485,16 +485,16 @@ Partial Public Class Obreza
 
     Private Sub PortWiseViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PortWiseViewToolStripMenuItem1.Click
         If PortWiseViewToolStripMenuItem1.Checked = True Then
-            ' tabreset clears every view check before this one is toggled, so at most one view is
+            ' UncheckViews clears every view check before this one is toggled, so at most one view is
             ' ever checked.
-            tabreset()
+            UncheckViews()
             PortWiseViewToolStripMenuItem1.Checked = False
             ' field1 and field2 name the grouping columns for the chosen view. Empty strings mean
             ' no grouping.
             field1 = ""
             field2 = ""
         Else
-            tabreset()
+            UncheckViews()
             PortWiseViewToolStripMenuItem1.Checked = True
             field1 = "Port"
             field2 = ""
@@ -505,12 +505,12 @@ Partial Public Class Obreza
 
     Private Sub CountryWiseViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CountryWiseViewToolStripMenuItem1.Click
         If CountryWiseViewToolStripMenuItem1.Checked = True Then
-            tabreset()
+            UncheckViews()
             CountryWiseViewToolStripMenuItem1.Checked = False
             field1 = ""
             field2 = ""
         Else
-            tabreset()
+            UncheckViews()
             CountryWiseViewToolStripMenuItem1.Checked = True
             field1 = "CountName"
             field2 = ""
@@ -520,10 +520,10 @@ Partial Public Class Obreza
 
     Private Sub QuarterlyViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuarterlyViewToolStripMenuItem1.Click
         If QuarterlyViewToolStripMenuItem1.Checked = True Then
-            tabreset()
+            UncheckViews()
             QuarterlyViewToolStripMenuItem1.Checked = False
         Else
-            tabreset()
+            UncheckViews()
             QuarterlyViewToolStripMenuItem1.Checked = True
 
 
@@ -549,12 +549,12 @@ Partial Public Class Obreza
 
     Private Sub YearWiseViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YearWiseViewToolStripMenuItem.Click
         If YearWiseViewToolStripMenuItem.Checked = True Then
-            tabreset()
+            UncheckViews()
             YearWiseViewToolStripMenuItem.Checked = False
             field1 = ""
             field2 = ""
         Else
-            tabreset()
+            UncheckViews()
 
             YearWiseViewToolStripMenuItem.Checked = True
             field1 = "Year"
@@ -564,12 +564,12 @@ Partial Public Class Obreza
 
     Private Sub MonthlyViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MonthlyViewToolStripMenuItem.Click
         If MonthlyViewToolStripMenuItem.Checked = True Then
-            tabreset()
+            UncheckViews()
             MonthlyViewToolStripMenuItem.Checked = False
             field1 = ""
             field2 = ""
         Else
-            tabreset()
+            UncheckViews()
 
             MonthlyViewToolStripMenuItem.Checked = True
             field1 = "Year"
@@ -580,7 +580,7 @@ Partial Public Class Obreza
     ''' Unchecks every view menu item. Each view handler calls this first to keep the views mutually
     ''' exclusive.
     ''' </summary>
-    Private Sub tabreset()
+    Private Sub UncheckViews()
         MonthlyViewToolStripMenuItem.Checked = False
         YearWiseViewToolStripMenuItem.Checked = False
         QuarterlyViewToolStripMenuItem1.Checked = False

@@ -46,13 +46,13 @@ Partial Public Class Obreza
             ' New tables on every search, so rows and columns from the previous run are not
             ' reused.
             Globals.dtMain = New DataTable
-            dt3 = New DataTable
+            dtSearchMonths = New DataTable
 
-            Dim dt4 As Date = Date.Now
+            Dim searchStart As Date = Date.Now
 
 
-            Dim monthint1 As Integer
-            Dim monthint2 As Integer
+            Dim startMonth As Integer
+            Dim endMonth As Integer
 
 
             Globals.searchData = New OleDbConnection(searchConstring)
@@ -152,24 +152,24 @@ Partial Public Class Obreza
                 dtMain.Clear()
             End If
 
-            If dt3.Rows.Count > 0 Then
+            If dtSearchMonths.Rows.Count > 0 Then
 
-                dt3.Columns.Clear()
-                dt3.Rows.Clear()
-                dt3.Clear()
+                dtSearchMonths.Columns.Clear()
+                dtSearchMonths.Rows.Clear()
+                dtSearchMonths.Clear()
 
             End If
             Globals.i = 0
 
 
             ' MonthArray index 0 to 11 maps to serialmonth 1 to 12, so "March" at index 2 gives 3.
-            ' If no name matches, monthint1 stays 0 and 0 is what the range query is given.
+            ' If no name matches, startMonth stays 0 and 0 is what the range query is given.
             Dim xy As Integer = 0
             Do Until xy = 12
 
                 If MonthArray(xy).ToString.ToLower = smonth.Text.ToLower Then
 
-                    monthint1 = xy + 1
+                    startMonth = xy + 1
                     Exit Do
                 End If
                 xy += 1
@@ -181,7 +181,7 @@ Partial Public Class Obreza
 
                 If MonthArray(xz).ToString.ToLower = emonth.Text.ToLower Then
 
-                    monthint2 = xz + 1
+                    endMonth = xz + 1
 
                     Exit Do
                 End If
@@ -202,8 +202,8 @@ Partial Public Class Obreza
                 ' order; both ends are inclusive. Column order matters: Item(0) is month, Item(1)
                 ' year, Item(2) completepath in the loop below. CInt on non-numeric year text
                 ' throws and lands in the Catch.
-                Dim cmd As New OleDb.OleDbDataAdapter("SELECT [month],[year],[completepath] FROM [Month] where [ID] >= " & "(Select [id] from [Month] where [year]= " & CInt(yearstart) & " and [serialmonth]= " & monthint1 & ";) and [ID] <= " & "(Select [id] from [Month] where [year]= " & CInt(yearend) & " and [serialmonth]= " & monthint2 & ";);", connObreza)
-                cmd.Fill(dt3)
+                Dim monthAdapter As New OleDb.OleDbDataAdapter("SELECT [month],[year],[completepath] FROM [Month] where [ID] >= " & "(Select [id] from [Month] where [year]= " & CInt(yearstart) & " and [serialmonth]= " & startMonth & ";) and [ID] <= " & "(Select [id] from [Month] where [year]= " & CInt(yearend) & " and [serialmonth]= " & endMonth & ";);", connObreza)
+                monthAdapter.Fill(dtSearchMonths)
                 connObreza.Close()
 
             Catch ex As Exception
@@ -469,20 +469,20 @@ Partial Public Class Obreza
                 SearchQuery = SearchQuery.Substring(0, SearchQuery.Length - 5)
             End If
 
-            Dim SearchCondition As String = ""
+            Dim insertSql As String = ""
 
 
-            If dt3.Rows.Count <> 0 Then
+            If dtSearchMonths.Rows.Count <> 0 Then
 
-                ' Globals.i was reset to 0 before the month lookup and walks every row of dt3.
-                Do Until i >= dt3.Rows.Count
+                ' Globals.i was reset to 0 before the month lookup and walks every row of dtSearchMonths.
+                Do Until i >= dtSearchMonths.Rows.Count
 
                     '' ::::::::::: 19-12-2014 ::::::::::::::::
 
-                    databasename = type.Substring(0, 1) & dt3(Globals.i).Item(2).ToString
+                    databasename = type.Substring(0, 1) & dtSearchMonths(Globals.i).Item(2).ToString
                     ' For example, type "Export", month "Jan" and year "2014" give table
                     ' "ExportJan2014" and a database name of "E" followed by completepath.
-                    tablename = type & dt3(Globals.i).Item(0).ToString & dt3(Globals.i).Item(1).ToString
+                    tablename = type & dtSearchMonths(Globals.i).Item(0).ToString & dtSearchMonths(Globals.i).Item(1).ToString
 
                     '' ::::::::::: 19-12-2014 ::::::::::::::::
 
@@ -531,17 +531,17 @@ Partial Public Class Obreza
                                 ' INSERT ... IN writes straight into the temp database through the
                                 ' month file's own connection, so matching rows are never loaded
                                 ' into memory here.
-                                SearchCondition = "INSERT INTO [Search] IN '" & Path.GetTempPath() & "tempEI.accdb' SELECT " & query2 + ""
+                                insertSql = "INSERT INTO [Search] IN '" & Path.GetTempPath() & "tempEI.accdb' SELECT " & query2 + ""
 
 
                             Else
 
-                                SearchCondition = "INSERT INTO [Search] IN '" & Path.GetTempPath() & "tempEI.accdb' SELECT " & query2 + " where " & SearchQuery & ""
+                                insertSql = "INSERT INTO [Search] IN '" & Path.GetTempPath() & "tempEI.accdb' SELECT " & query2 + " where " & SearchQuery & ""
 
                             End If
 
 
-                            command1 = New OleDb.OleDbCommand(SearchCondition, connData)
+                            command1 = New OleDb.OleDbCommand(insertSql, connData)
 
                             connData.Open()
 
@@ -557,7 +557,7 @@ Partial Public Class Obreza
                         Finally
                             connData.Dispose()
                             command1.Dispose()
-                            SearchCondition = Nothing
+                            insertSql = Nothing
                             GC.Collect()
                         End Try
 
@@ -647,8 +647,8 @@ Partial Public Class Obreza
                     SplitContainer1.Visible = True
                     Me.Cursor = System.Windows.Forms.Cursors.Arrow
 
-                    dt3.Clear()
-                    dt3.Dispose()
+                    dtSearchMonths.Clear()
+                    dtSearchMonths.Dispose()
                     GC.Collect()
 
                     GoTo SaveHistory
@@ -662,7 +662,7 @@ Partial Public Class Obreza
                 ' 471.
                 If Globals.SummaryState = 0 Then
 
-                    Summary_Populate1()
+                    PopulateSummary()
 
 
                 Else
@@ -675,11 +675,11 @@ Partial Public Class Obreza
                 End If
 
 
-                Dim dt5 As Date = Date.Now
+                Dim searchEnd As Date = Date.Now
 
                 ' Elapsed time is counted in whole seconds from the button click, including the
                 ' file copy.
-                Dim result As Long = DateDiff(DateInterval.Second, dt4, dt5)
+                Dim result As Long = DateDiff(DateInterval.Second, searchStart, searchEnd)
                 ' Totals are taken over every row found, not only the first window in dtMain.
                 Dim dtTotals As DataTable = FilterID(1, rowcount, rowcount, query, ToolStripStatusLabel4)
 

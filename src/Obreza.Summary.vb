@@ -205,7 +205,7 @@ Partial Public Class Obreza
         End If
     End Sub
 
-    Private Sub Summary_Populate1()
+    Private Sub PopulateSummary()
         Dim count As Integer
         Dim dt As New DataTable
         Dim p As Integer
@@ -357,7 +357,7 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub ITCHSCodeViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ITCHSCodeViewToolStripMenuItem.Click
-        tabreset()
+        UncheckViews()
         TabsReady = False
         TabsReadyCheck = False
         field1 = "ItemNo"
@@ -375,7 +375,7 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub ChapterViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChapterViewToolStripMenuItem.Click
-        tabreset()
+        UncheckViews()
         TabsReady = False
         TabsReadyCheck = False
         field1 = "ItemNo"
@@ -396,7 +396,7 @@ Partial Public Class Obreza
         Dim dt As DataTable
         Dim secondsDiff As Long
         Dim CommandString As String = ""
-        Dim template As List(Of String) = New List(Of String)
+        Dim tabNames As List(Of String) = New List(Of String)
         searchData = New OleDb.OleDbConnection(searchConstring)
         FlowLayoutPanel2.Visible = False
         searchData = New OleDb.OleDbConnection(searchConstring)
@@ -405,30 +405,30 @@ Partial Public Class Obreza
         dt = New DataTable()
         dadapter = New OleDb.OleDbDataAdapter(CommandString, searchData)
         dadapter.Fill(dt)
-        Dim countryList As New List(Of String)
+        Dim chapterList As New List(Of String)
         Dim row As DataRow
         For Each row In dt.Rows
             ' The same two-character chapter rule applies here. A shorter ItemNo value throws.
-            countryList.Add(row(field1).ToString().Substring(0, 2))
+            chapterList.Add(row(field1).ToString().Substring(0, 2))
         Next
-        ListRemoveDups(countryList, False)
-        countryList.Sort()
+        ListRemoveDups(chapterList, False)
+        chapterList.Sort()
         Dim i As Integer
-        For i = 0 To countryList.Count - 1
-            Dim z As String = countryList.Item(i).ToString.ToLower
-            template.Add(z)
+        For i = 0 To chapterList.Count - 1
+            Dim z As String = chapterList.Item(i).ToString.ToLower
+            tabNames.Add(z)
             z = Nothing
         Next
 
-        For th1 = 0 To template.Count - 1
+        For th1 = 0 To tabNames.Count - 1
             ' This adds 10 ms per tab on the UI thread, e.g. 98 chapters wait about one second.
             Thread.Sleep(10)
-            TabControl1.TabPages.Add(template.Item(th1).ToString)
+            TabControl1.TabPages.Add(tabNames.Item(th1).ToString)
         Next
         TabControl1.Dock = DockStyle.Fill
         TabControl1.Visible = True
         TabControl1.SelectedIndex = 0
-        template.Clear()
+        tabNames.Clear()
         command1.Dispose()
         GC.Collect()
         ''''query secion for the selected page of the tabcontrol
@@ -460,12 +460,12 @@ Partial Public Class Obreza
     Private Sub ITCHSViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ITCHSViewToolStripMenuItem.Click
         ' In year-wise mode the view fields are cleared instead of set.
         If YearWiseViewToolStripMenuItem.Checked = True Then
-            tabreset()
+            UncheckViews()
             ITCHSViewToolStripMenuItem.Checked = False
             field1 = ""
             field2 = ""
         Else
-            tabreset()
+            UncheckViews()
             ITCHSViewToolStripMenuItem.Checked = True
             field1 = "ItemNo"
             field2 = ""
@@ -475,12 +475,12 @@ Partial Public Class Obreza
     Private Sub ChapterViewToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChapterViewToolStripMenuItem1.Click
 
         If YearWiseViewToolStripMenuItem.Checked = True Then
-            tabreset()
+            UncheckViews()
             ChapterViewToolStripMenuItem1.Checked = False
             field1 = ""
             field2 = ""
         Else
-            tabreset()
+            UncheckViews()
             ChapterViewToolStripMenuItem1.Checked = True
             ' Access column names are not case-sensitive, so "Itemno" selects the same column as
             ' "ItemNo".
@@ -505,7 +505,7 @@ Partial Public Class Obreza
         End If
         Dim dt As DataTable
         Dim CommandString As String = ""
-        Dim template As List(Of String) = New List(Of String)
+        Dim tabNames As List(Of String) = New List(Of String)
         searchData = New OleDb.OleDbConnection(searchConstring)
         ' Tabs are built only for a single-field view. When field2 is set, the method just clears
         ' the tabs.
@@ -517,29 +517,29 @@ Partial Public Class Obreza
             dt = New DataTable()
             dadapter = New OleDb.OleDbDataAdapter(CommandString, searchData)
             dadapter.Fill(dt)
-            Dim chkst As String
-            Dim change As String
+            Dim itemCode As String
+            Dim chapterCode As String
             For rowIndex As Integer = 0 To dt.Rows.Count - 1
-                chkst = dt(rowIndex)(0).ToString
-                change = ""
+                itemCode = dt(rowIndex)(0).ToString
+                chapterCode = ""
                 ' The chapter is the first two characters of the code, e.g. "84713010" gives tab
                 ' "84". A value shorter than two characters throws.
-                change = chkst.Substring(0, 2)
-                template.Add(change)
-                change = Nothing
-                chkst = Nothing
+                chapterCode = itemCode.Substring(0, 2)
+                tabNames.Add(chapterCode)
+                chapterCode = Nothing
+                itemCode = Nothing
             Next
-            ListRemoveDups(template, False)
-            template.Sort()
+            ListRemoveDups(tabNames, False)
+            tabNames.Sort()
             Dim i As Integer
-            For i = 0 To template.Count - 1
+            For i = 0 To tabNames.Count - 1
                 Thread.Sleep(10)
-                TabControl1.TabPages.Add(template(i).ToString())
+                TabControl1.TabPages.Add(tabNames(i).ToString())
             Next
             TabControl1.Dock = DockStyle.Fill
             TabControl1.Visible = True
             TabControl1.SelectedIndex = 0
-            template.Clear()
+            tabNames.Clear()
             command1.Dispose()
             GC.Collect()
             searchData = New OleDb.OleDbConnection(searchConstring)

@@ -141,10 +141,10 @@ Partial Public Class Obreza
         h3Font.Dispose()
 
 
-        ' mrow is a form field, so the row position carries over between PrintPage calls for the
+        ' printRow is a form field, so the row position carries over between PrintPage calls for the
         ' same document. It is only reset to 0 once every row is printed.
-        While mrow < dgv1.Rows.Count
-            Dim dgvrow1 As DataGridViewRow = dgv1.Rows(mrow)
+        While printRow < dgv1.Rows.Count
+            Dim dgvrow1 As DataGridViewRow = dgv1.Rows(printRow)
             Dim leftMargin As Single = e.MarginBounds.Left
             Dim height As Single = 0
             For Each dgvcell1 As DataGridViewCell In dgvrow1.Cells
@@ -164,7 +164,7 @@ Partial Public Class Obreza
             Next
             NewPage = False
             yPos += height
-            mrow += 1
+            printRow += 1
             ' Checks whether one more row of the same height would still fit above the bottom
             ' margin.
             If (yPos + height > e.MarginBounds.Bottom) Then
@@ -173,13 +173,13 @@ Partial Public Class Obreza
                 ' with NewPage set, that pass draws the column headers in that row's cell sizes
                 ' instead of its values. Printing then resumes at the following row, so headers
                 ' repeat at the top of each later page and no data row is skipped.
-                mrow -= 1
+                printRow -= 1
                 NewPage = True
                 Exit Sub
             End If
         End While
         ' Resetting here lets the next print or preview start again from the first row.
-        mrow = 0
+        printRow = 0
         dgv1 = Nothing
     End Sub
     Private Sub ToolStripMenuItem7_Click(sender As System.Object, e As System.EventArgs) Handles ToolStripMenuItem7.Click
@@ -245,26 +245,26 @@ Partial Public Class Obreza
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
-        Dim curr1tab As Integer = 0
+        Dim selectedTabIndex As Integer = 0
         If TabControl1.TabPages.Count > 0 Then
             CurrentTab1 = TabControl1.SelectedTab.Text
-            curr1tab = TabControl1.SelectedIndex
+            selectedTabIndex = TabControl1.SelectedIndex
         End If
 
         ' TabsReady is False while TabCheck is adding tabs and setting SelectedIndex. That keeps this
         ' handler from running queries against half-built tab sets. It becomes True only once the
         ' tabs exist.
         If TabsReady = True Then
-            curr1tab = TabControl1.SelectedIndex
+            selectedTabIndex = TabControl1.SelectedIndex
             searchData = New OleDbConnection(searchConstring)
-            Dim df As String = ""
-            Dim sp As String = ""
-            Dim bldListing As New List(Of String)
+            Dim distinctSql As String = ""
+            Dim selectSql As String = ""
+            Dim innerTabNames As New List(Of String)
 
             ' The quarterly view builds its own content and returns early, so the product filter
             ' below is not applied to it.
             If QuarterlyViewToolStripMenuItem1.Checked Then
-                TabControl1.TabPages.Item(curr1tab).Controls.Add(TabControl2)
+                TabControl1.TabPages.Item(selectedTabIndex).Controls.Add(TabControl2)
                 Call Quarterly(syear.Text, eyear.Text, TabControl2.SelectedIndex + 1, False)
                 Exit Sub
             End If
@@ -273,12 +273,12 @@ Partial Public Class Obreza
             ' Only field1 set gives one tab row with the grid directly inside. field1 and field2
             ' both set gives nested tabs, with the grid inside the inner tab.
             If field1 <> "" And field2 = "" Then
-                df = ""
-                sp = "Select " & query & " from [Search] where [" & field1 & "] like ?"
+                distinctSql = ""
+                selectSql = "Select " & query & " from [Search] where [" & field1 & "] like ?"
                 searchData = New OleDbConnection(searchConstring)
                 dtMain = New DataTable
                 DataGridView1.DataSource = Nothing
-                dadapter = New OleDbDataAdapter(sp, searchData)
+                dadapter = New OleDbDataAdapter(selectSql, searchData)
                 ' The trailing "%" makes this a prefix match. For example, a tab "Ind" also
                 ' matches "India" and "Indonesia".
                 dadapter.SelectCommand.Parameters.AddWithValue("?", TabControl1.SelectedTab.Text & "%")
@@ -288,16 +288,16 @@ Partial Public Class Obreza
                 TabControl1.SelectedTab.Controls.Add(DataGridView1)
 
             ElseIf field1 <> "" And field2 <> "" Then
-                df = "Select distinct [" & field2 & "] from [Search] where [" & field1 & "] like ?"
+                distinctSql = "Select distinct [" & field2 & "] from [Search] where [" & field1 & "] like ?"
                 searchData = New OleDbConnection(searchConstring)
-                command1 = New OleDbCommand(df, searchData)
+                command1 = New OleDbCommand(distinctSql, searchData)
                 ' Uses CurrentTab1, which was set from the selected tab above.
                 command1.Parameters.AddWithValue("?", CurrentTab1 & "%")
                 searchData.Open()
 
                 Dim oDataReader As OleDbDataReader = command1.ExecuteReader()
                 While oDataReader.Read()
-                    bldListing.Add(oDataReader(0).ToString())
+                    innerTabNames.Add(oDataReader(0).ToString())
                 End While
                 oDataReader.Close()
                 searchData.Close()
@@ -305,14 +305,14 @@ Partial Public Class Obreza
                 ' Inner tabs are rebuilt for the newly selected outer tab. The grid is then loaded
                 ' for the first inner tab.
                 TabControl2.TabPages.Clear()
-                For i As Integer = 0 To bldListing.Count - 1
-                    TabControl2.TabPages.Add(bldListing(i).ToString)
+                For i As Integer = 0 To innerTabNames.Count - 1
+                    TabControl2.TabPages.Add(innerTabNames(i).ToString)
                 Next
-                bldListing.Clear()
+                innerTabNames.Clear()
                 command1.Dispose()
                 GC.Collect()
 
-                sp = "Select " & query & " from [Search] where [" & field2 & "] like ? and [" & field1 & "] like ?"
+                selectSql = "Select " & query & " from [Search] where [" & field2 & "] like ? and [" & field1 & "] like ?"
                 ' Clearing the selected page first means TabControl2 is the only child there once
                 ' the grid has moved on.
                 TabControl1.SelectedTab.Controls.Clear()
@@ -323,7 +323,7 @@ Partial Public Class Obreza
 
                 dtMain = New DataTable
                 DataGridView1.DataSource = Nothing
-                dadapter = New OleDbDataAdapter(sp, searchData)
+                dadapter = New OleDbDataAdapter(selectSql, searchData)
                 ' OLE DB parameters are positional, so they must be added in the order the "?"
                 ' marks appear: field2 first, then field1.
                 dadapter.SelectCommand.Parameters.AddWithValue("?", TabControl2.TabPages(0).Text & "%")
@@ -518,10 +518,10 @@ Partial Public Class Obreza
 
     Private Sub CountryVsPortToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CountryVsPortToolStripMenuItem.Click
         If CountryVsPortToolStripMenuItem.Checked Then
-            Call tabreset()
+            Call UncheckViews()
             CountryVsPortToolStripMenuItem.Checked = False
         Else
-            Call tabreset()
+            Call UncheckViews()
             CountryVsPortToolStripMenuItem.Checked = True
         End If
 
@@ -533,10 +533,10 @@ Partial Public Class Obreza
 
     Private Sub PortWithCountryToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles PortWithCountryToolStripMenuItem.Click
         If PortWithCountryToolStripMenuItem.Checked Then
-            Call tabreset()
+            Call UncheckViews()
             PortWithCountryToolStripMenuItem.Checked = False
         Else
-            Call tabreset()
+            Call UncheckViews()
             PortWithCountryToolStripMenuItem.Checked = True
         End If
 

@@ -240,7 +240,7 @@ Public Class ViewTests
                     End Sub)
     End Sub
 
-    ''' <summary>Summary_Populate1: each list counts every result row once per value; a chapter is the first two digits.</summary>
+    ''' <summary>PopulateSummary: each list counts every result row once per value; a chapter is the first two digits.</summary>
     <Fact>
     Public Sub SummaryCountsEachValueOfTheResults()
         WithSummary(Sub()
