@@ -330,12 +330,11 @@ Partial Public Class Obreza
         For i = 0 To distinctValues.Count - 1
 
             ' Each value gets a new connection, so a failed value does not stop the rest.
-            searchData = New OleDbConnection(searchConstring)
             Try
                 searchData = New OleDbConnection(searchConstring)
                 ' SELECT INTO with an "Excel 12.0 XML" target makes the provider create a sheet
                 ' named after the value. The column list comes from query.
-                command1 = New OleDbCommand("SELECT " + query + " INTO [Excel 12.0 XML;DATABASE=" + DefaultExcelPath + ";HDR=Yes;].[" + distinctValues(i).ToString + "] from [Search] where [" + Replace(field, "]", "]]") + "] like ?", searchData)
+                command1 = New OleDbCommand("SELECT " + query + " INTO [Excel 12.0 XML;DATABASE=" + DefaultExcelPath + ";HDR=Yes;].[" + distinctValues(i) + "] from [Search] where [" + Replace(field, "]", "]]") + "] like ?", searchData)
                 ' The match is the whole value, so each sheet holds that value's rows only.
                 command1.Parameters.AddWithValue("?", distinctValues(i))
 

@@ -133,7 +133,7 @@ Partial Public Class Obreza
         Try
             If TreeView3.SelectedNode.IsSelected Then
                 ' A node's Name holds the History ID, which is also the snapshot's file name.
-                Dim historyFile As New FileInfo(Application.StartupPath & "\History\" & TreeView3.SelectedNode.Name.ToString & ".history")
+                Dim historyFile As New FileInfo(Application.StartupPath & "\History\" & TreeView3.SelectedNode.Name & ".history")
                 ' The snapshot is copied over the temp database so that the following reads return
                 ' this saved search.
                 historyFile.CopyTo(System.IO.Path.GetTempPath() & "tempEI.accdb", True)

@@ -60,7 +60,7 @@ Partial Public Class Obreza
         Dim dt As New DataTable
         Dim conn As New OleDbConnection(IMSConstring)
         Dim SearchName As String
-        Dim da1 As New OleDbDataAdapter
+        Dim da1 As OleDbDataAdapter
 
         ' The newest SavedSearch row by ID decides the next name. Substring(6) skips the six
         ' letters of "Search" and parses the rest, so "Search12" gives "Search13". Every SearchID
@@ -215,8 +215,8 @@ Partial Public Class Obreza
             curr = ""
         End If
         If q = DialogResult.Yes Then
-            Dim itcCode As String = TextBox1.Text.ToString
-            Dim itemDescription As String = TextBox2.Text.ToString
+            Dim itcCode As String = TextBox1.Text
+            Dim itemDescription As String = TextBox2.Text
             Try
                 connObreza = New OleDbConnection(IMSConstring)
                 ' The values bind by position, so they must follow the column order in the Insert.

@@ -167,7 +167,7 @@ Partial Public Class Obreza
             Dim xy As Integer = 0
             Do Until xy = 12
 
-                If MonthArray(xy).ToString.ToLower = smonth.Text.ToLower Then
+                If MonthArray(xy).ToLower = smonth.Text.ToLower Then
 
                     startMonth = xy + 1
                     Exit Do
@@ -179,7 +179,7 @@ Partial Public Class Obreza
             Dim xz As Integer = 0
             Do Until xz = 12
 
-                If MonthArray(xz).ToString.ToLower = emonth.Text.ToLower Then
+                If MonthArray(xz).ToLower = emonth.Text.ToLower Then
 
                     endMonth = xz + 1
 
@@ -300,7 +300,7 @@ Partial Public Class Obreza
                         Exit Sub
 
                     Else
-                        SearchQuery = SearchQuery & "[ItemNo] like '" & Globals.ITC_Split(i1).ToString & "%' or "
+                        SearchQuery = SearchQuery & "[ItemNo] like '" & Globals.ITC_Split(i1) & "%' or "
 
 
                     End If
@@ -419,7 +419,7 @@ Partial Public Class Obreza
                 Dim j As Integer
                 For j = 0 To Globals.Mode_Split.Count - 1
 
-                    SearchQuery = SearchQuery & "[Mode] like '" & Globals.Mode_Split(j).ToString.Replace("'", "''") & "%' or "
+                    SearchQuery = SearchQuery & "[Mode] like '" & Globals.Mode_Split(j).Replace("'", "''") & "%' or "
                 Next
 
                 SearchQuery = SearchQuery.Substring(0, SearchQuery.Length - 4)
@@ -773,7 +773,7 @@ Partial Public Class Obreza
                 ' search.
                 If _MissingFilesList.Count > 0 Then
                     For i2 As Integer = 0 To _MissingFilesList.Count - 1
-                        messagetodisplay1 = messagetodisplay1 & _MissingFilesList.Item(i2).ToString & System.Environment.NewLine
+                        messagetodisplay1 = messagetodisplay1 & _MissingFilesList.Item(i2) & System.Environment.NewLine
                     Next
                 End If
 

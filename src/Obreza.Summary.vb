@@ -397,7 +397,6 @@ Partial Public Class Obreza
         Dim secondsDiff As Long
         Dim CommandString As String = ""
         Dim tabNames As List(Of String) = New List(Of String)
-        searchData = New OleDb.OleDbConnection(searchConstring)
         FlowLayoutPanel2.Visible = False
         searchData = New OleDb.OleDbConnection(searchConstring)
         CommandString = "Select distinct [" & field1 & "] from Search"
@@ -415,7 +414,7 @@ Partial Public Class Obreza
         chapterList.Sort()
         Dim i As Integer
         For i = 0 To chapterList.Count - 1
-            Dim z As String = chapterList.Item(i).ToString.ToLower
+            Dim z As String = chapterList.Item(i).ToLower
             tabNames.Add(z)
             z = Nothing
         Next
@@ -423,7 +422,7 @@ Partial Public Class Obreza
         For th1 = 0 To tabNames.Count - 1
             ' This adds 10 ms per tab on the UI thread, e.g. 98 chapters wait about one second.
             Thread.Sleep(10)
-            TabControl1.TabPages.Add(tabNames.Item(th1).ToString)
+            TabControl1.TabPages.Add(tabNames.Item(th1))
         Next
         TabControl1.Dock = DockStyle.Fill
         TabControl1.Visible = True
@@ -521,7 +520,6 @@ Partial Public Class Obreza
             Dim chapterCode As String
             For rowIndex As Integer = 0 To dt.Rows.Count - 1
                 itemCode = dt(rowIndex)(0).ToString
-                chapterCode = ""
                 ' The chapter is the first two characters of the code, e.g. "84713010" gives tab
                 ' "84". A value shorter than two characters throws.
                 chapterCode = itemCode.Substring(0, 2)
@@ -534,7 +532,7 @@ Partial Public Class Obreza
             Dim i As Integer
             For i = 0 To tabNames.Count - 1
                 Thread.Sleep(10)
-                TabControl1.TabPages.Add(tabNames(i).ToString())
+                TabControl1.TabPages.Add(tabNames(i))
             Next
             TabControl1.Dock = DockStyle.Fill
             TabControl1.Visible = True

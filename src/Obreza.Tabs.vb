@@ -306,7 +306,7 @@ Partial Public Class Obreza
                 ' for the first inner tab.
                 TabControl2.TabPages.Clear()
                 For i As Integer = 0 To innerTabNames.Count - 1
-                    TabControl2.TabPages.Add(innerTabNames(i).ToString)
+                    TabControl2.TabPages.Add(innerTabNames(i))
                 Next
                 innerTabNames.Clear()
                 command1.Dispose()
@@ -388,7 +388,7 @@ Partial Public Class Obreza
             Next
             For j As Integer = 0 To bldListing.Count - 1
                 Thread.Sleep(10)
-                TabControl1.TabPages.Add(bldListing(j).ToString)
+                TabControl1.TabPages.Add(bldListing(j))
             Next
             TabControl1.Dock = DockStyle.Fill
             TabControl1.Visible = True
@@ -437,7 +437,7 @@ Partial Public Class Obreza
             Next
             For j As Integer = 0 To bldListing.Count - 1
                 Thread.Sleep(10)
-                TabControl1.TabPages.Add(bldListing(j).ToString)
+                TabControl1.TabPages.Add(bldListing(j))
             Next
             TabControl1.Dock = DockStyle.Fill
             TabControl1.Visible = True
@@ -464,7 +464,7 @@ Partial Public Class Obreza
 
             For j As Integer = 0 To bldListing.Count - 1
                 Thread.Sleep(10)
-                TabControl2.TabPages.Add(bldListing(j).ToString)
+                TabControl2.TabPages.Add(bldListing(j))
             Next
             bldListing.Clear()
             command1.Dispose()
