@@ -224,12 +224,12 @@ Public Class frmPrefSearch
     End Sub
 
     ''' <summary>
-    ''' Bound to Button5 ("Save"). While the panel is collapsed (width 666), a click only expands
-    ''' it, and saving needs another click.
+    ''' Saves the query. While the panel is collapsed (width 666), a click only expands it, and
+    ''' saving needs another click.
     ''' </summary>
-    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
+    Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
         If Me.Width <= 666 Then
-            Button3_Click_1(sender, e)
+            Button3_Click(sender, e)
         Else
             ' Mode and currency do not count. At least one of HS code, description, country or
             ' port must be set.
@@ -278,7 +278,7 @@ Public Class frmPrefSearch
     ''' Button3.Text doubles as the panel state. Going from 666 to 990 in steps of 12 sets 28
     ''' widths. Sleep runs on the UI thread, so the form does not respond until the resize ends.
     ''' </summary>
-    Private Sub Button3_Click_1(sender As System.Object, e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
         Me.Cursor = Cursors.AppStarting
         If Button3.Text = "View Options" Then
             Button3.Text = "Hide Options"
@@ -462,11 +462,11 @@ Public Class frmPrefSearch
     ''' </summary>
     Private Sub Button7_Click(sender As Object, e As System.EventArgs) Handles Button7.Click
         If Me.Width <= 666 Then
-            Button3_Click_1(sender, e)
+            Button3_Click(sender, e)
         Else
             If TextBox1.Text = "" And TextBox2.Text = "" And lbCountry.SelectedItems.Count = 0 And lbPort.SelectedItems.Count = 0 Then
                 MessageBox.Show("Please select atleast one query parameter as mentioned below :" & System.Environment.NewLine & "1.) ITC HS Code" & System.Environment.NewLine & "2.) Product Description" & System.Environment.NewLine & "3.) Country" & System.Environment.NewLine & "4.) Indian Port")
-                Button3_Click_1(sender, e)
+                Button3_Click(sender, e)
                 Exit Sub
             End If
 
@@ -575,8 +575,8 @@ Public Class frmPrefSearch
 
             Exit Sub
         End If
-        Dim savedtitle As New MonthYear
-        savedtitle.ShowDialog(Me)
+        Dim monthYearForm As New MonthYear
+        monthYearForm.ShowDialog(Me)
         ' SearchCheck is set by the MonthYear dialog. Anything but True cancels the run.
         If SearchCheck = False Then
             Exit Sub
