@@ -342,26 +342,22 @@ Public Class frmPrefSearch
             QType = "Import"
         End If
 
-        val = ""
         val = DataGridView1.Item("ITCCode", DataGridView1.CurrentCell.RowIndex).Value.ToString
         If val <> "" Then
             TextBox1.Text = val
         End If
 
-        val = ""
         val = DataGridView1.Item("ItemDescription", DataGridView1.CurrentCell.RowIndex).Value.ToString
 
         If val <> "" Then
             TextBox2.Text = val
         End If
 
-        val = ""
         val = DataGridView1.Item("Mode", DataGridView1.CurrentCell.RowIndex).Value.ToString
         If val <> "" Then
             ComboBox2.Text = val
         End If
 
-        val = ""
         val = DataGridView1.Item("Currency", DataGridView1.CurrentCell.RowIndex).Value.ToString
         If val <> "" Then
             ' The stored text is matched against the display names. Any other non-empty value
@@ -428,26 +424,22 @@ Public Class frmPrefSearch
             End If
         End If
 
-        val = ""
         val = DataGridView1.Item("Country", DataGridView1.CurrentCell.RowIndex).Value.ToString
         If val <> "" Then
-            Dim Country_Split() As String = {}
-            Country_Split = val.Split(",")
+            Dim Country_Split() As String = val.Split(",")
             If Country_Split.Count > 0 Then
-                For Each clb_val As Object In Country_Split
-                    lbCountry.SelectedItem = clb_val.ToString
+                For Each clb_val As String In Country_Split
+                    lbCountry.SelectedItem = clb_val
                 Next
             End If
         End If
 
-        val = ""
         val = DataGridView1.Item("Port", DataGridView1.CurrentCell.RowIndex).Value.ToString
         If val <> "" Then
-            Dim Port_Split() As String = {}
-            Port_Split = val.Split(",")
+            Dim Port_Split() As String = val.Split(",")
             If Port_Split.Count > 0 Then
-                For Each clb_val As Object In Port_Split
-                    lbPort.SelectedItem = clb_val.ToString
+                For Each clb_val As String In Port_Split
+                    lbPort.SelectedItem = clb_val
                 Next
             End If
         End If
@@ -739,7 +731,7 @@ Public Class frmPrefSearch
             arritc = QITC.Split(",")
             For i As Integer = 0 To arritc.Count - 1
                 sqlquery += "[ItemNo] like ? or "
-                sqlparams.Add(arritc(i).ToString + "%")
+                sqlparams.Add(arritc(i) + "%")
             Next
             ' Cuts the last " or " (4 characters) left by the loop.
             sqlquery = sqlquery.Substring(0, sqlquery.Length - 4)
@@ -751,7 +743,7 @@ Public Class frmPrefSearch
             arritc = QProduct.Split(",")
             For i As Integer = 0 To arritc.Count - 1
                 sqlquery += "[ItemDes] like ? or "
-                sqlparams.Add(arritc(i).ToString + "%")
+                sqlparams.Add(arritc(i) + "%")
             Next
             sqlquery = sqlquery.Substring(0, sqlquery.Length - 4)
             sqlquery += ") and "
@@ -762,7 +754,7 @@ Public Class frmPrefSearch
             sqlquery += "("
             For i As Integer = 0 To _Mode1.Count - 1
                 sqlquery += "[Mode] like ? or "
-                sqlparams.Add(_Mode1(i).ToString + "%")
+                sqlparams.Add(_Mode1(i) + "%")
             Next
             sqlquery = sqlquery.Substring(0, sqlquery.Length - 4)
             sqlquery += ") and "
@@ -772,7 +764,7 @@ Public Class frmPrefSearch
             sqlquery += "("
             For i As Integer = 0 To _Country_Split.Count - 1
                 sqlquery += "[CountName] like ? or "
-                sqlparams.Add(_Country_Split(i).ToString + "%")
+                sqlparams.Add(_Country_Split(i) + "%")
             Next
             sqlquery = sqlquery.Substring(0, sqlquery.Length - 4)
             sqlquery += ") and "
@@ -781,7 +773,7 @@ Public Class frmPrefSearch
             sqlquery += "("
             For i As Integer = 0 To _Port_Split.Count - 1
                 sqlquery += "[Port] like ? or "
-                sqlparams.Add(_Port_Split(i).ToString + "%")
+                sqlparams.Add(_Port_Split(i) + "%")
             Next
             sqlquery = sqlquery.Substring(0, sqlquery.Length - 4)
             sqlquery += ") and "
