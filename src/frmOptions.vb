@@ -6,10 +6,10 @@ Imports System.Data.OleDb
 Public Class frmOptions
 
     ''' <summary>
-    ''' Writes one box's state into the named ImpField column; it reads nothing.
+    ''' Writes one box's state into the named ImpField column.
     ''' </summary>
-    Friend Sub GetFields(ByRef cba As CheckBox, ByVal _field As String)
-        Dim val = Convert.ToInt32(cba.Checked)
+    Friend Sub SaveField(ByRef box As CheckBox, ByVal _field As String)
+        Dim val = Convert.ToInt32(box.Checked)
 
         Dim command1 As New OleDbCommand
         ' Data Source is a relative path, so Obreza.accdb is opened from the process's current
@@ -53,7 +53,8 @@ Public Class frmOptions
         OnLoadEvent()
         Dim val As Integer
         Dim val1 As Integer
-        Dim command1, command2 As New OleDbCommand
+        Dim command1 As New OleDbCommand
+        Dim command2 As OleDbCommand
         Dim aReader, aReader2 As OleDbDataReader
 
         Dim ConString As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=Obreza.accdb;Persist Security Info=true"
@@ -352,64 +353,64 @@ Public Class frmOptions
     End Sub
 
     Private Sub chkIDate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIDate.CheckedChanged
-        GetFields(chkIDate, "Date")
+        SaveField(chkIDate, "Date")
     End Sub
     Private Sub chkIItem_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIItem.CheckedChanged
-        GetFields(chkIItem, "ItemCode")
+        SaveField(chkIItem, "ItemCode")
     End Sub
     Private Sub chkIItemDes_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIItemDes.CheckedChanged
-        GetFields(chkIItemDes, "ItemDes")
+        SaveField(chkIItemDes, "ItemDes")
     End Sub
     Private Sub chkIPort_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIPort.CheckedChanged
-        GetFields(chkIPort, "Port")
+        SaveField(chkIPort, "Port")
     End Sub
     Private Sub chkICountry_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkICountry.CheckedChanged
-        GetFields(chkICountry, "Country")
+        SaveField(chkICountry, "Country")
     End Sub
     Private Sub chkIQty_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIQty.CheckedChanged
-        GetFields(chkIQty, "Qty")
+        SaveField(chkIQty, "Qty")
     End Sub
     Private Sub chkIUnit_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIUnit.CheckedChanged
-        GetFields(chkIUnit, "Unit")
+        SaveField(chkIUnit, "Unit")
     End Sub
     Private Sub chkIValue_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIValue.CheckedChanged
-        GetFields(chkIValue, "Value")
+        SaveField(chkIValue, "Value")
     End Sub
     Private Sub chkIRate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIRate.CheckedChanged
-        GetFields(chkIRate, "Rate")
+        SaveField(chkIRate, "Rate")
     End Sub
     Private Sub chkIMode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIMode.CheckedChanged
-        GetFields(chkIMode, "Mode")
+        SaveField(chkIMode, "Mode")
     End Sub
     Private Sub chkIMonth_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIMonth.CheckedChanged
-        GetFields(chkIMonth, "Month")
+        SaveField(chkIMonth, "Month")
     End Sub
     Private Sub chkIYear_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIYear.CheckedChanged
-        GetFields(chkIYear, "Year")
+        SaveField(chkIYear, "Year")
     End Sub
     Private Sub chkIParName_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIParName.CheckedChanged
-        GetFields(chkIParName, "Party")
+        SaveField(chkIParName, "Party")
     End Sub
     Private Sub chkISteamer_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkISteamer.CheckedChanged
-        GetFields(chkISteamer, "Shipper")
+        SaveField(chkISteamer, "Shipper")
     End Sub
     Private Sub chkDIP_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDIP.CheckedChanged
-        GetFields(chkDIP, "DIP")
+        SaveField(chkDIP, "DIP")
     End Sub
     Private Sub chkTD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTD.CheckedChanged
-        GetFields(chkTD, "TD")
+        SaveField(chkTD, "TD")
     End Sub
     Private Sub chkTVWD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTVWD.CheckedChanged
-        GetFields(chkTVWD, "TVWD")
+        SaveField(chkTVWD, "TVWD")
     End Sub
     Private Sub chkRWD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkRWD.CheckedChanged
-        GetFields(chkRWD, "RWD")
+        SaveField(chkRWD, "RWD")
     End Sub
     Private Sub chkIUSD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIUSD.CheckedChanged
-        GetFields(chkIUSD, "USD")
+        SaveField(chkIUSD, "USD")
     End Sub
     Private Sub chkIEU_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIEU.CheckedChanged
-        GetFields(chkIEU, "Euro")
+        SaveField(chkIEU, "Euro")
     End Sub
 
     ''' <summary>
@@ -419,7 +420,7 @@ Public Class frmOptions
         OnLoadEvent()
     End Sub
     Private Sub chkIINR_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIINR.CheckedChanged
-        ' Unchecking the INR box clears USD and Euro, and each clear writes 0 through GetFields.
+        ' Unchecking the INR box clears USD and Euro, and each clear writes 0 through SaveField.
         ' The two Rate boxes are not tied to it.
         If chkIINR.Checked = False Then
             chkIUSD.Checked = False
@@ -432,13 +433,13 @@ Public Class frmOptions
         End If
     End Sub
     Private Sub chkIFPort_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIFPort.CheckedChanged
-        GetFields(chkIFPort, "FPort")
+        SaveField(chkIFPort, "FPort")
     End Sub
     Private Sub chkIRateUSD_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIRateUSD.CheckedChanged
-        GetFields(chkIRateUSD, "RateUSD")
+        SaveField(chkIRateUSD, "RateUSD")
     End Sub
     Private Sub chkIRateEURO_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkIRateEURO.CheckedChanged
-        GetFields(chkIRateEURO, "RateEURO")
+        SaveField(chkIRateEURO, "RateEURO")
     End Sub
 
     Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
