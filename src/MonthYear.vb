@@ -33,8 +33,8 @@ Public Class MonthYear
         End If
         ' Serial month is 12 minus the list index, so the month list runs from serial 12 down to
         ' 1: index 0 gives 12, index 3 gives 9.
-        Dim months1 As Integer = 12 - smonth.SelectedIndex
-        Dim months As Integer = 12 - emonth.SelectedIndex
+        Dim startSerial As Integer = 12 - smonth.SelectedIndex
+        Dim endSerial As Integer = 12 - emonth.SelectedIndex
         ' Columns are cleared along with rows so that Fill builds the schema again from this
         ' query.
         If dtitc.Rows.Count > 0 Then
@@ -50,9 +50,9 @@ Public Class MonthYear
             ' taken on ID, so IDs must rise with calendar order.
             da = New OleDb.OleDbDataAdapter("SELECT [month],[year],[completepath] FROM [Month] where [ID] >= (Select [id] from [Month] where [year]= ? and [serialmonth]= ?;) and [ID] <= (Select [id] from [Month] where [year]= ? and [serialmonth]= ?;);", connObreza)
             da.SelectCommand.Parameters.AddWithValue("?", CInt(syear.Text))
-            da.SelectCommand.Parameters.AddWithValue("?", months1)
+            da.SelectCommand.Parameters.AddWithValue("?", startSerial)
             da.SelectCommand.Parameters.AddWithValue("?", CInt(eyear.Text))
-            da.SelectCommand.Parameters.AddWithValue("?", months)
+            da.SelectCommand.Parameters.AddWithValue("?", endSerial)
             da.Fill(dtitc)
         Catch ex As Exception
             MessageBox.Show("ADO.NET Library Error" & Environment.NewLine & ex.Message, "ADO.NET Library Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -79,12 +79,12 @@ Public Class MonthYear
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim LastMonthTable As New DataTable
-        Dim lastmonthmonth As String
         Dim lastmonthyear As String
+        Dim lastmonthyear1 As String
         Dim lastserialmonth As Integer
         Dim lastserialmonth1 As Integer
-        lastmonthmonth = ""
         lastmonthyear = ""
+        lastmonthyear1 = ""
         lastserialmonth = 0
         lastserialmonth1 = 0
         connObreza = New OleDb.OleDbConnection(obrezaConstring)
@@ -95,8 +95,8 @@ Public Class MonthYear
             ' A month counts when its column 5 file name exists under either the "E" or the "I"
             ' prefix.
             If IO.File.Exists(Application.StartupPath & "\App_Data\Data\E" & LastMonthTable(i)(5).ToString) Or IO.File.Exists(Application.StartupPath & "\App_Data\Data\I" & LastMonthTable(i)(5).ToString) Then
-                lastmonthmonth = LastMonthTable(i)(2).ToString
                 lastmonthyear = LastMonthTable(i)(2).ToString
+                lastmonthyear1 = LastMonthTable(i)(2).ToString
                 lastserialmonth = LastMonthTable(i)(3)
                 lastserialmonth1 = LastMonthTable(i)(3)
                 Exit For
@@ -116,7 +116,7 @@ Public Class MonthYear
             connObreza = New OleDb.OleDbConnection(obrezaConstring)
             ' Start and end come from the same row, so this loads one month. If no row matched,
             ' the values are still empty and zero here.
-            da = New OleDb.OleDbDataAdapter("SELECT [month],[year],[completepath] FROM [Month] where [ID] >= (Select [id] from [Month] where [year]= " & lastmonthmonth & " and [serialmonth]= " & lastserialmonth & ";) and [ID] <= (Select [id] from [Month] where [year]= " & lastmonthyear & " and [serialmonth]= " & lastserialmonth1 & ";);", connObreza)
+            da = New OleDb.OleDbDataAdapter("SELECT [month],[year],[completepath] FROM [Month] where [ID] >= (Select [id] from [Month] where [year]= " & lastmonthyear & " and [serialmonth]= " & lastserialmonth & ";) and [ID] <= (Select [id] from [Month] where [year]= " & lastmonthyear1 & " and [serialmonth]= " & lastserialmonth1 & ";);", connObreza)
             da.Fill(dtitc)
         Catch ex As Exception
             MessageBox.Show("ADO.NET Library Error" & Environment.NewLine & ex.Message, "ADO.NET Library Error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
