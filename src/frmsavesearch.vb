@@ -21,7 +21,7 @@ Public Class frmsavesearch
             ' SaveSearch.accdb. With no current cell this throws, and the outer Catch shows the
             ' corrupted-data message.
             Dim SearchNo As String = Me.DataGridView1.Item(0, Me.DataGridView1.CurrentCell.RowIndex).Value
-            Dim RecombCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + Application.StartupPath + "\SaveSearch.accdb")
+            Dim SaveSearchCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + Application.StartupPath + "\SaveSearch.accdb")
             ' The temp database is always rebuilt from a copy of dll\db.dll, so each view
             ' starts from that template. Only a missing file is handled here; other IO
             ' errors reach the outer Catch.
@@ -52,17 +52,17 @@ Public Class frmsavesearch
                            "[Foreign Country] as [CountName], [Indian Port] as [Port], [Mode], [ParName],[Shippers Name], [Month], [Year], [Basic Duty] as [Duty], [Total Duty], [Total Value With Duty], [Rate With Duty]"
             ' Appends the saved table's rows into [Search] inside the temp file, with
             ' columns renamed to the grid's names.
-            command1 = New OleDbCommand("INSERT INTO [Search] IN '" & System.IO.Path.GetTempPath & "tempEI.accdb' Select " & fldSearch & " from [" + SearchNo + "]", RecombCon)
+            command1 = New OleDbCommand("INSERT INTO [Search] IN '" & System.IO.Path.GetTempPath & "tempEI.accdb' Select " & fldSearch & " from [" + SearchNo + "]", SaveSearchCon)
             Try
-                RecombCon.Open()
+                SaveSearchCon.Open()
                 command1.ExecuteNonQuery()
-                RecombCon.Close()
+                SaveSearchCon.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 Exit Sub
             Finally
-                RecombCon.Close()
-                RecombCon.Dispose()
+                SaveSearchCon.Close()
+                SaveSearchCon.Dispose()
                 command1.Dispose()
                 GC.Collect()
             End Try
@@ -162,7 +162,7 @@ Public Class frmsavesearch
             Me.Cursor = Cursors.Default
             Exit Sub
         End If
-        Dim RecombCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + Application.StartupPath + "\SaveSearch.accdb")
+        Dim SaveSearchCon As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + Application.StartupPath + "\SaveSearch.accdb")
         Dim IMScon As New OleDb.OleDbConnection(IMSConstring)
         ' The list entry is removed before the table is dropped, so a failed DROP leaves the table
         ' with no list entry.
@@ -174,10 +174,10 @@ Public Class frmsavesearch
 
         ' A table name cannot be passed as an OLE DB parameter, so the ID is concatenated into the
         ' statement.
-        Dim cmd_recompilation_Comment As New OleDb.OleDbCommand("DROP TABLE " & SearchNo & ";", RecombCon)
-        RecombCon.Open()
-        cmd_recompilation_Comment.ExecuteNonQuery()
-        RecombCon.Close()
+        Dim DropCmd As New OleDb.OleDbCommand("DROP TABLE " & SearchNo & ";", SaveSearchCon)
+        SaveSearchCon.Open()
+        DropCmd.ExecuteNonQuery()
+        SaveSearchCon.Close()
         dataRefresh()
         Me.Cursor = Cursors.Default
     End Sub
@@ -191,7 +191,7 @@ Public Class frmsavesearch
     Private Sub dataRefresh()
         Dim DT As New DataTable
         Dim IMScon As New OleDbConnection(IMSConstring)
-        Dim adapter As New OleDbDataAdapter
+        Dim adapter As OleDbDataAdapter
         adapter = New OleDbDataAdapter("SELECT SearchID, SearchParameters, SearchDate, SearchTime FROM [SavedSearch] order by [ID] desc", IMScon)
         adapter.Fill(DT)
         DataGridView1.DataSource = DT
