@@ -594,14 +594,14 @@ Partial Public Class Obreza
 
     Private Sub AvailableSubscriptionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AvailableSubscriptionToolStripMenuItem.Click
         Dim n As New Subscribed
-        ' Search is 0 from the Available Subscription item and 1 from the Not Subscribed item.
-        n.Search = 0
+        ' ListType is 0 from the Available Subscription item and 1 from the Not Subscribed item.
+        n.ListType = 0
         n.ShowDialog()
     End Sub
 
     Private Sub NotSubscribedToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NotSubscribedToolStripMenuItem.Click
         Dim n As New Subscribed
-        n.Search = 1
+        n.ListType = 1
         n.ShowDialog()
     End Sub
 

@@ -1,9 +1,9 @@
 Public Class Subscribed
     ' 0 lists the months that have a data file, 1 the months that have none.
-    Public Search As Integer
+    Public ListType As Integer
 
     Private Sub Subscribed_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If Search = 0 Then
+        If ListType = 0 Then
             Me.Text = "Available Subscription"
         Else
             Me.Text = "Not Subscribed"
@@ -16,7 +16,7 @@ Public Class Subscribed
         For Each row As DataRow In dt.Rows
             ' A month has data when its export or its import file exists, as in GetMonths.
             Dim hasData As Boolean = System.IO.File.Exists(Application.StartupPath & "\App_Data\Data\E" & row("completepath").ToString) Or System.IO.File.Exists(Application.StartupPath & "\App_Data\Data\I" & row("completepath").ToString)
-            If hasData = (Search = 0) Then
+            If hasData = (ListType = 0) Then
                 ListBox1.Items.Add(row("Month").ToString & " " & row("Year").ToString)
             End If
         Next
