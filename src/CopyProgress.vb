@@ -127,9 +127,9 @@ Public Class CopyProgress
     Public Sub backup()
         ' An empty destination copies nothing and still reports success.
         If DestinationFolder <> "" Then
-            Dim dt As New DirectoryInfo(SourceFolder)
+            Dim sourceDir As New DirectoryInfo(SourceFolder)
             ' Only top-level files are copied; subfolders are skipped.
-            Dim fi As FileInfo() = dt.GetFiles()
+            Dim fi As FileInfo() = sourceDir.GetFiles()
 
             For Each File As FileInfo In fi
                 ' Paths are joined without a separator, so SourceFolder and DestinationFolder must
@@ -153,8 +153,8 @@ Public Class CopyProgress
 
     Public Sub Restore()
         If DestinationFolder <> "" Then
-            Dim dt As New DirectoryInfo(SourceFolder)
-            Dim fi As FileInfo() = dt.GetFiles()
+            Dim sourceDir As New DirectoryInfo(SourceFolder)
+            Dim fi As FileInfo() = sourceDir.GetFiles()
 
             For Each File As FileInfo In fi
                 If System.IO.File.Exists(DestinationFolder & File.Name) Then
