@@ -611,8 +611,10 @@ Partial Public Class Obreza
                     ElseIf QuarterlyViewToolStripMenuItem1.Checked Then
 
                         ' The quarterly view clears the tabs itself and is given the year range
-                        ' instead of field1/field2.
+                        ' instead of field1/field2. Quarter 1 is loaded into the selected quarter tab,
+                        ' so Jan~Mar is selected first.
                         TabControl1.TabPages.Clear()
+                        TabControl2.SelectedIndex = 0
                         Quarterly(syear.Text, eyear.Text, 1, True)
 
 

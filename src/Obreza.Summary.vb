@@ -457,8 +457,8 @@ Partial Public Class Obreza
 
 
     Private Sub ITCHSViewToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ITCHSViewToolStripMenuItem.Click
-        ' In year-wise mode the view fields are cleared instead of set.
-        If YearWiseViewToolStripMenuItem.Checked = True Then
+        ' When this view is already checked, a click unchecks it and clears the view fields.
+        If ITCHSViewToolStripMenuItem.Checked = True Then
             UncheckViews()
             ITCHSViewToolStripMenuItem.Checked = False
             field1 = ""
@@ -473,7 +473,7 @@ Partial Public Class Obreza
 
     Private Sub ChapterViewToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChapterViewToolStripMenuItem1.Click
 
-        If YearWiseViewToolStripMenuItem.Checked = True Then
+        If ChapterViewToolStripMenuItem1.Checked = True Then
             UncheckViews()
             ChapterViewToolStripMenuItem1.Checked = False
             field1 = ""

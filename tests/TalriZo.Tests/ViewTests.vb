@@ -132,6 +132,19 @@ Public Class ViewTests
                End Sub)
     End Sub
 
+    ''' <summary>The ITC HS code view chosen after Year-wise is checked, and the next search gives one tab per code.</summary>
+    <Fact>
+    Public Sub HSCodeViewAfterYearWiseTabsByCode()
+        UI.Run(Sub()
+                   Pick(Main.YearWiseViewToolStripMenuItem)
+                   Pick(Main.ITCHSViewToolStripMenuItem)
+                   Assert.True(Main.ITCHSViewToolStripMenuItem.Checked)
+                   Search()
+                   Assert.Equal(8, Main.TabControl1.TabCount)
+                   EachTabShowsItsRows("ITC HS Code", Function(v, t) v = t)
+               End Sub)
+    End Sub
+
     ''' <summary>Chapter (next search) and the chapter item (at once) give one tab per two-digit chapter; with no
     ''' rows the two "Show Results by" items show no tab.</summary>
     <Fact>
@@ -157,6 +170,7 @@ Public Class ViewTests
     End Sub
 
     ''' <summary>Quarterly: a tab per year, four quarter tabs each showing its months; a year keeps the chosen quarter;
+    ''' a second search with the last quarter tab selected shows the selected quarter's rows;
     ''' "Show Results by ITC HS Code" leaves the view, so the next search shows all rows in one grid.</summary>
     <Fact>
     Public Sub QuarterlyShowsEachQuarterOfEachYear()
@@ -180,6 +194,11 @@ Public Class ViewTests
                    Assert.Empty(Grid.Rows)
                    Main.TabControl2.SelectedIndex = 0
                    Assert.Equal(4, Grid.Rows.Count)
+                   Main.TabControl2.SelectedIndex = 3
+                   Search()
+                   Assert.Same(Main.TabControl2.SelectedTab, Main.DataGridView1.Parent)
+                   Assert.Equal(4, Grid.Rows.Count)
+                   Assert.All(Grid.AsEnumerable, Sub(r) Assert.Contains(r("Month").ToString.Substring(0, 3), quarters(Main.TabControl2.SelectedIndex)))
                    Main.ITCHSCodeViewToolStripMenuItem.PerformClick()
                    Search()
                    Assert.Equal(38, Grid.Rows.Count)
